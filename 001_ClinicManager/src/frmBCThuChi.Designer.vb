@@ -1,0 +1,170 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmBCThuChi
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.lblNgayKT = New System.Windows.Forms.Label()
+        Me.lblNgayBD = New System.Windows.Forms.Label()
+        Me.lblTitle = New System.Windows.Forms.Label()
+        Me.btnPreview = New System.Windows.Forms.Button()
+        Me.btnPrint = New System.Windows.Forms.Button()
+        Me.btnExit = New System.Windows.Forms.Button()
+        Me.txtNgayKT = New vLibrary.DateTextBox()
+        Me.txtNgayBD = New vLibrary.DateTextBox()
+        Me.lblLoaiPhieu = New System.Windows.Forms.Label()
+        Me.txtLoaiPhieu = New System.Windows.Forms.ComboBox()
+        Me.SuspendLayout()
+        '
+        'lblNgayKT
+        '
+        Me.lblNgayKT.AutoSize = True
+        Me.lblNgayKT.Location = New System.Drawing.Point(220, 65)
+        Me.lblNgayKT.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.lblNgayKT.Name = "lblNgayKT"
+        Me.lblNgayKT.Size = New System.Drawing.Size(65, 16)
+        Me.lblNgayKT.TabIndex = 9
+        Me.lblNgayKT.Text = "Đến ngày"
+        '
+        'lblNgayBD
+        '
+        Me.lblNgayBD.AutoSize = True
+        Me.lblNgayBD.Location = New System.Drawing.Point(12, 65)
+        Me.lblNgayBD.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.lblNgayBD.Name = "lblNgayBD"
+        Me.lblNgayBD.Size = New System.Drawing.Size(57, 16)
+        Me.lblNgayBD.TabIndex = 8
+        Me.lblNgayBD.Text = "Từ ngày"
+        '
+        'lblTitle
+        '
+        Me.lblTitle.Font = New System.Drawing.Font("Tahoma", 15.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblTitle.Location = New System.Drawing.Point(0, 9)
+        Me.lblTitle.Name = "lblTitle"
+        Me.lblTitle.Size = New System.Drawing.Size(431, 33)
+        Me.lblTitle.TabIndex = 10
+        Me.lblTitle.Text = "Báo cáo thu chi"
+        Me.lblTitle.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'btnPreview
+        '
+        Me.btnPreview.Location = New System.Drawing.Point(123, 195)
+        Me.btnPreview.Name = "btnPreview"
+        Me.btnPreview.Size = New System.Drawing.Size(75, 23)
+        Me.btnPreview.TabIndex = 6
+        Me.btnPreview.Text = "&Xem"
+        Me.btnPreview.UseVisualStyleBackColor = True
+        '
+        'btnPrint
+        '
+        Me.btnPrint.Location = New System.Drawing.Point(204, 195)
+        Me.btnPrint.Name = "btnPrint"
+        Me.btnPrint.Size = New System.Drawing.Size(75, 23)
+        Me.btnPrint.TabIndex = 7
+        Me.btnPrint.Text = "&In"
+        Me.btnPrint.UseVisualStyleBackColor = True
+        '
+        'btnExit
+        '
+        Me.btnExit.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnExit.Location = New System.Drawing.Point(285, 195)
+        Me.btnExit.Name = "btnExit"
+        Me.btnExit.Size = New System.Drawing.Size(75, 23)
+        Me.btnExit.TabIndex = 8
+        Me.btnExit.Text = "Thoát"
+        Me.btnExit.UseVisualStyleBackColor = True
+        '
+        'txtNgayKT
+        '
+        Me.txtNgayKT.Location = New System.Drawing.Point(314, 62)
+        Me.txtNgayKT.Margin = New System.Windows.Forms.Padding(4)
+        Me.txtNgayKT.Name = "txtNgayKT"
+        Me.txtNgayKT.Size = New System.Drawing.Size(81, 22)
+        Me.txtNgayKT.TabIndex = 1
+        Me.txtNgayKT.Text = "  /  /    "
+        '
+        'txtNgayBD
+        '
+        Me.txtNgayBD.Location = New System.Drawing.Point(119, 62)
+        Me.txtNgayBD.Margin = New System.Windows.Forms.Padding(4)
+        Me.txtNgayBD.Name = "txtNgayBD"
+        Me.txtNgayBD.Size = New System.Drawing.Size(89, 22)
+        Me.txtNgayBD.TabIndex = 0
+        Me.txtNgayBD.Text = "  /  /    "
+        '
+        'lblLoaiPhieu
+        '
+        Me.lblLoaiPhieu.AutoSize = True
+        Me.lblLoaiPhieu.Location = New System.Drawing.Point(12, 94)
+        Me.lblLoaiPhieu.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.lblLoaiPhieu.Name = "lblLoaiPhieu"
+        Me.lblLoaiPhieu.Size = New System.Drawing.Size(70, 16)
+        Me.lblLoaiPhieu.TabIndex = 19
+        Me.lblLoaiPhieu.Text = "Loại phiếu"
+        '
+        'txtLoaiPhieu
+        '
+        Me.txtLoaiPhieu.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.txtLoaiPhieu.FormattingEnabled = True
+        Me.txtLoaiPhieu.Items.AddRange(New Object() {"Phiếu thu", "Phiếu chi", "Phiểu thu đối chiếu chênh lệch", "Phiểu chi đối chiếu chênh lệch"})
+        Me.txtLoaiPhieu.Location = New System.Drawing.Point(120, 90)
+        Me.txtLoaiPhieu.Name = "txtLoaiPhieu"
+        Me.txtLoaiPhieu.Size = New System.Drawing.Size(303, 24)
+        Me.txtLoaiPhieu.TabIndex = 2
+        '
+        'frmBCThuChi
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 16.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.btnExit
+        Me.ClientSize = New System.Drawing.Size(431, 230)
+        Me.Controls.Add(Me.txtLoaiPhieu)
+        Me.Controls.Add(Me.lblLoaiPhieu)
+        Me.Controls.Add(Me.btnExit)
+        Me.Controls.Add(Me.btnPrint)
+        Me.Controls.Add(Me.btnPreview)
+        Me.Controls.Add(Me.lblTitle)
+        Me.Controls.Add(Me.txtNgayKT)
+        Me.Controls.Add(Me.lblNgayKT)
+        Me.Controls.Add(Me.txtNgayBD)
+        Me.Controls.Add(Me.lblNgayBD)
+        Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.KeyPreview = True
+        Me.Margin = New System.Windows.Forms.Padding(4)
+        Me.MaximizeBox = False
+        Me.Name = "frmBCThuChi"
+        Me.Text = "R"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents txtNgayKT As vLibrary.DateTextBox
+    Friend WithEvents lblNgayKT As System.Windows.Forms.Label
+    Friend WithEvents txtNgayBD As vLibrary.DateTextBox
+    Friend WithEvents lblNgayBD As System.Windows.Forms.Label
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents btnPreview As System.Windows.Forms.Button
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents lblLoaiPhieu As System.Windows.Forms.Label
+    Friend WithEvents txtLoaiPhieu As System.Windows.Forms.ComboBox
+End Class

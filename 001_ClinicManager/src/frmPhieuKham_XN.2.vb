@@ -1,0 +1,4 @@
+Partial Public Class frmPhieuKham_XN
+    Inherits System.Windows.Forms.Form
+
+End Class

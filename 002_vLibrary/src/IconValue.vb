@@ -1,0 +1,6 @@
+Public Enum IconValue
+    vbCritical = 16
+    vbInformation = 64
+    vbExclamation = 48
+    vbQuestion = 32
+End Enum
