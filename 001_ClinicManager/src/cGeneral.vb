@@ -54,7 +54,7 @@ Module cGeneral
         '- Th Locked: 0-Chua bi khoa; 1- Da bi khoa
 
         Dim sSQL As String = "Select COUNT(*) FROM KHOACT WHERE LoaiPhieu='" & _
-            tbl & "' AND NGAYKHOA=" & vSQL.vSQl(FormatDate(mNgay, "A"), "D")
+            tbl & "' AND NGAYKHOA=" & vLibrary.vSQL.vSQl(FormatDate(mNgay, "A"), "D")
         rows = OpenTable(sSQL, "KHOACT")
 
         ' Nonzero means the day is locked for this voucher type. If the query fails, the result
@@ -75,7 +75,7 @@ Module cGeneral
         ' Only unlocking (mLocked = 1) needs the mnuKhoaSo menu to be enabled. Locking is always
         ' allowed.
         If mLocked = 1 And frmMain.mnuKhoaSo.Enabled = False Then
-            MgBox("Bạn không có quyền mở khoá chứng từ.", , , IconValue.Critical)
+            MgBox("Bạn không có quyền mở khoá chứng từ.", , , IconValue.vbCritical)
             Exit Sub
         End If
 
@@ -87,13 +87,13 @@ Module cGeneral
 
         Dim mKh As Long
         If showmsg Then
-            mKh = MgBox(msg, Buttons.YesNo)
+            mKh = MgBox(msg, Buttons.vbYesNo)
             If mKh <> vbYes Then Exit Sub
         End If
 
         On Error Resume Next
         ' Flips the flag: 0 becomes 1 (lock) and 1 becomes 0 (unlock).
-        sSQL = "Update " & TblName & " set Locked=" & 1 - mLocked & " where " & fName & "=" & vSQL.vSQl(Id, mType)
+        sSQL = "Update " & TblName & " set Locked=" & 1 - mLocked & " where " & fName & "=" & vLibrary.vSQL.vSQl(Id, mType)
         errmsg = ExcuteSQL(sSQL)
 
         If errmsg = "" Then
@@ -169,7 +169,7 @@ Module cGeneral
         ' Only the "PC" prefix puts the computer name in the ID. Any other prefix uses sOther
         ' alone.
         If sPreFix = "PC" Then
-            sPC = vSQL.GetComputerName() & sOther
+            sPC = vLibrary.vSQL.GetComputerName() & sOther
         Else
             sPC = sOther
         End If

@@ -62,8 +62,8 @@ Public Class frmBCBangKe
         Dim ds As DataSet
         If txtMauBC.SelectedIndex = 0 Then
             sSql = "SELECT NgayKham,SUM(SoTien) as TongTien,'' as SoTienChu FROM PhieuKham WHERE TrangThai <> 2 GROUP BY NgayKham "
-            sSql = vLibrary.vSQL.InsertPre(sSql, "NgayKham>=" & vSQL(txtNgayBD.Value, "D"))
-            sSql = vLibrary.vSQL.InsertPre(sSql, "NgayKham<=" & vSQL(txtNgayKT.Value, "D"))
+            sSql = vLibrary.vSQL.InsertPre(sSql, "NgayKham>=" & vStrings.vSQL(txtNgayBD.Value, "D"))
+            sSql = vLibrary.vSQL.InsertPre(sSql, "NgayKham<=" & vStrings.vSQL(txtNgayKT.Value, "D"))
 
             ' The daily totals are copied to a temp table so that each row's amount in words can
             ' be filled in and then joined back to the detail rows.
@@ -76,21 +76,21 @@ Public Class frmBCBangKe
                 NgayKham = vLibrary.vDateTime.FormatDate(tb.Rows(i)("NgayKham"), "A")
                 ' The key is the day alone, which matches the GROUP BY NgayKham above, so each
                 ' UPDATE touches exactly one row.
-                sSql = "UPDATE " & vLibrary.vSQL.TmpTable & "PhieuKhamTT SET SoTienChu='" & vLibrary.vConvert.NumToString1(SoTien) & " đồng' WHERE NgayKham=" & vSQL(NgayKham, "D")
+                sSql = "UPDATE " & vLibrary.vSQL.TmpTable & "PhieuKhamTT SET SoTienChu='" & vLibrary.vConvert.NumToString1(SoTien) & " đồng' WHERE NgayKham=" & vStrings.vSQL(NgayKham, "D")
                 ExcuteSQL(sSql)
             Next
             ' Every slip on a day picks up that day's total in words through the date join. This
             ' layout has no per-service figures, so quantity and unit price are 0.
             sSql = "SELECT MABN,P.NgayKham,HoTen,0 as SoLuong,0 as DonGia,SoTien as ThanhTien,SoTienChu FROM PhieuKham as P LEFT JOIN " & vLibrary.vSQL.TmpTable & "PhieuKhamTT as PTT  ON P.NgayKham=PTT.NgayKham WHERE P.TrangThai <> 2 ORDER BY MABN "
             sTmp = "BKBANLE.rpt"
-            sSql = vLibrary.vSQL.InsertPre(sSql, "P.NgayKham>=" & vSQL(txtNgayBD.Value, "D"))
-            sSql = vLibrary.vSQL.InsertPre(sSql, "P.NgayKham<=" & vSQL(txtNgayKT.Value, "D"))
+            sSql = vLibrary.vSQL.InsertPre(sSql, "P.NgayKham>=" & vStrings.vSQL(txtNgayBD.Value, "D"))
+            sSql = vLibrary.vSQL.InsertPre(sSql, "P.NgayKham<=" & vStrings.vSQL(txtNgayKT.Value, "D"))
         Else
             sTmp = "BKBANLE_DV.rpt"
             sSql = "SELECT NgayKham,MaDV,SUM(SoLuong*DonGia) as TongTien,'' as SoTienChu " & _
                    " FROM PhieuKhamCT LEFT JOIN PhieuKham ON PhieuKhamCT.MAPK=PhieuKham.MAPK WHERE PhieuKham.TrangThai <> 2 GROUP BY NgayKham,MADV "
-            sSql = vLibrary.vSQL.InsertPre(sSql, "NgayKham>=" & vSQL(txtNgayBD.Value, "D"))
-            sSql = vLibrary.vSQL.InsertPre(sSql, "NgayKham<=" & vSQL(txtNgayKT.Value, "D"))
+            sSql = vLibrary.vSQL.InsertPre(sSql, "NgayKham>=" & vStrings.vSQL(txtNgayBD.Value, "D"))
+            sSql = vLibrary.vSQL.InsertPre(sSql, "NgayKham<=" & vStrings.vSQL(txtNgayKT.Value, "D"))
 
             Temp = vLibrary.vSQL.SqlToTmpFile1(sSql, "PhieuKhamTT")
             sSql = "SELECT * FROM " & vLibrary.vSQL.TmpTable & "PhieuKhamTT"
@@ -101,7 +101,7 @@ Public Class frmBCBangKe
                 NgayKham = vLibrary.vDateTime.FormatDate(tb.Rows(i)("NgayKham"), "A")
                 MADV = vLibrary.vConvert.CString(tb.Rows(i)("MADV"))
                 ' The key is the day plus the service code, which matches GROUP BY NgayKham,MADV.
-                sSql = "UPDATE " & vLibrary.vSQL.TmpTable & "PhieuKhamTT SET SoTienChu='" & vLibrary.vConvert.NumToString1(SoTien) & " đồng' WHERE NgayKham=" & vSQL(NgayKham, "D") & " AND MADV='" & MADV & "'"
+                sSql = "UPDATE " & vLibrary.vSQL.TmpTable & "PhieuKhamTT SET SoTienChu='" & vLibrary.vConvert.NumToString1(SoTien) & " đồng' WHERE NgayKham=" & vStrings.vSQL(NgayKham, "D") & " AND MADV='" & MADV & "'"
                 ExcuteSQL(sSql)
             Next
 
@@ -110,10 +110,10 @@ Public Class frmBCBangKe
                        " WHERE P.TrangThai <> 2 ORDER BY MABN,MAPKCT"
             ' An empty rId means no service was picked, and all services are listed.
             If csMaDV.rId <> "" Then
-                sSql = vLibrary.vSQL.InsertPre(sSql, "PC.MADV=" & vSQL(csMaDV.rId, ""))
+                sSql = vLibrary.vSQL.InsertPre(sSql, "PC.MADV=" & vStrings.vSQL(csMaDV.rId, ""))
             End If
-            sSql = vLibrary.vSQL.InsertPre(sSql, "P.NgayKham>=" & vSQL(txtNgayBD.Value, "D"))
-            sSql = vLibrary.vSQL.InsertPre(sSql, "P.NgayKham<=" & vSQL(txtNgayKT.Value, "D"))
+            sSql = vLibrary.vSQL.InsertPre(sSql, "P.NgayKham>=" & vStrings.vSQL(txtNgayBD.Value, "D"))
+            sSql = vLibrary.vSQL.InsertPre(sSql, "P.NgayKham<=" & vStrings.vSQL(txtNgayKT.Value, "D"))
 
             ' Detail rows go to a second temp table with the date and service filters already
             ' applied. The final query therefore needs no WHERE.

@@ -47,20 +47,20 @@ Public Class frmBCChiTietDV
         NameFld = IIf(lIds = "", "TenDV", "HoTen")
         lstDichVu.Columns(2).Text = IIf(lIds = "", "Tên dịch vụ", "Tên bệnh nhân")
         If lIds <> "" Then
-            lSql = InsertPre(lSql, "PC.MADV=" & vSQL(lIds, ""), "")
+            lSql = InsertPre(lSql, "PC.MADV=" & vStrings.vSQL(lIds, ""), "")
         End If
         If txtMaBSCD.SelectedValue <> "" Then _
-            lSql = InsertPre(lSql, "MABSCD=" & vSQL(txtMaBSCD.SelectedValue, ""), "")
+            lSql = InsertPre(lSql, "MABSCD=" & vStrings.vSQL(txtMaBSCD.SelectedValue, ""), "")
         If txtMaBSTH.SelectedValue <> "" Then _
-            lSql = InsertPre(lSql, "MABSTH=" & vSQL(txtMaBSTH.SelectedValue, ""), "")
+            lSql = InsertPre(lSql, "MABSTH=" & vStrings.vSQL(txtMaBSTH.SelectedValue, ""), "")
 
-        lSql = InsertPre(lSql, "NgayKham>=" & vSQL(txtNgayBD.Value, "D"), "")
-        lSql = InsertPre(lSql, "NgayKham<=" & vSQL(txtNgayKT.Value, "D"), "")
+        lSql = InsertPre(lSql, "NgayKham>=" & vStrings.vSQL(txtNgayBD.Value, "D"), "")
+        lSql = InsertPre(lSql, "NgayKham<=" & vStrings.vSQL(txtNgayKT.Value, "D"), "")
         If txtLoaiBN.SelectedValue <> "" Then
-            lSql = InsertPre(lSql, "MaLoaiBN=" & vSQL(txtLoaiBN.SelectedValue, ""), "")
+            lSql = InsertPre(lSql, "MaLoaiBN=" & vStrings.vSQL(txtLoaiBN.SelectedValue, ""), "")
         End If
 
-        ViewInfo(lstDichVu, lSql, 0, "MaBN", "NgayKham", NameFld, "+SoLuong", _
+        mListView.ViewInfo(lstDichVu, lSql, 0, "MaBN", "NgayKham", NameFld, "+SoLuong", _
                 "+DonGia", "+SoTien", "TenBSCD", "+TileLuongCD", "TenBSTH", "+TileLuongSP")
         ' Printing reuses this query, so the report shows the rows from the last View, not the
         ' current filter settings.
@@ -72,8 +72,8 @@ Public Class frmBCChiTietDV
 
             ' Column 5 is SoTien. The total row is added only after summing, so it never counts
             ' itself and never appears on an empty list.
-            lMoneys = SummaryColumn(lstDichVu, 5)
-            AddItem(lstDichVu, 0, "", "", "Tổng tiền", "", "", FormatNumber(lMoneys))
+            lMoneys = mListView.SummaryColumn(lstDichVu, 5)
+            mListView.AddItem(lstDichVu, 0, "", "", "Tổng tiền", "", "", FormatNumber(lMoneys))
         End If
     End Sub
 

@@ -93,12 +93,12 @@ Public Class frmBCLuong
             End If
         End If
         ' Both ends of the date range are inclusive.
-        gSQL = InsertPre(gSQL, "PK.NgayKham>=" & vSQL(txtNgayBD.Value, "D"))
-        gSQL = InsertPre(gSQL, "PK.NgayKham<=" & vSQL(txtNgayKT.Value, "D"))
+        gSQL = InsertPre(gSQL, "PK.NgayKham>=" & vStrings.vSQL(txtNgayBD.Value, "D"))
+        gSQL = InsertPre(gSQL, "PK.NgayKham<=" & vStrings.vSQL(txtNgayKT.Value, "D"))
         fldGroup = "TENBS"
 
         If clsLoaiBN.Value <> "" Then
-            gSQL = InsertPre(gSQL, "MaLoaiBN=" & vSQL(clsLoaiBN.Value))
+            gSQL = InsertPre(gSQL, "MaLoaiBN=" & vStrings.vSQL(clsLoaiBN.Value))
         End If
 
         ' Picking a service narrows the rows and regroups the report by service instead of doctor.
@@ -170,8 +170,8 @@ Public Class frmBCLuong
                "GROUP BY MABSTH, MaLoaiBN "
         ' These filters run before the PhieuKhac branch is appended, so that branch never receives
         ' the PK.* conditions. It gets its own NgayPS range.
-        gSQL = InsertPreUn(gSQL, "PK.NgayKham>=" & vSQL(txtNgayBD.Value, "D"))
-        gSQL = InsertPreUn(gSQL, "PK.NgayKham<=" & vSQL(txtNgayKT.Value, "D"))
+        gSQL = InsertPreUn(gSQL, "PK.NgayKham>=" & vStrings.vSQL(txtNgayBD.Value, "D"))
+        gSQL = InsertPreUn(gSQL, "PK.NgayKham<=" & vStrings.vSQL(txtNgayKT.Value, "D"))
         gSQL = InsertPreUn(gSQL, "PK.TrangThai <> 2")
 
         ' These rows carry the fixed MaLoaiBN 'BT', so they survive a patient-type filter only
@@ -179,8 +179,8 @@ Public Class frmBCLuong
         gSQL = gSQL & " UNION ALL " & _
                "SELECT 'BT' as MaLoaiBN,MANV as MABS,0 AS SoLuong,0  AS TienKham,0 AS LuongKham,0  AS SoTienCD, " & _
                "0 AS LuongCD,0 AS TienSP,0 as LuongSP,SUM(SoTien) as TienKhac,SUM(TienLuong) as LuongKhac  " & _
-               "FROM PhieuKhac WHERE NgayPS>=" & vSQL(txtNgayBD.Value, "D") & _
-               " AND NgayPS<=" & vSQL(txtNgayKT.Value, "D") & " GROUP BY MANV "
+               "FROM PhieuKhac WHERE NgayPS>=" & vStrings.vSQL(txtNgayBD.Value, "D") & _
+               " AND NgayPS<=" & vStrings.vSQL(txtNgayKT.Value, "D") & " GROUP BY MANV "
 
         ' The union goes to the temporary BangLuong table so the next query can group all branches
         ' together and join doctor names.
@@ -196,7 +196,7 @@ Public Class frmBCLuong
         'Loai benh nhân
 
         If clsLoaiBN.Value <> "" And clsLoaiBN.Value <> "CONGGOP" Then
-            gSQL = InsertPre(gSQL, "MaLoaiBN=" & vSQL(clsLoaiBN.Value))
+            gSQL = InsertPre(gSQL, "MaLoaiBN=" & vStrings.vSQL(clsLoaiBN.Value))
         End If
 
         ' Both replacements depend on the exact text "P.MaLoaiBN" and ",MaLoaiBN" in the query

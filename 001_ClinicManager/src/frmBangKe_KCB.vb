@@ -85,7 +85,7 @@ Public Class frmBangKe_KCB
         ' range.
         If txtNgayBD.Value = txtNgayKT.Value Then
             With CDate(txtNgayBD.Text)
-                sNgay = "Ngày " & SetId(.Day, 2) & " tháng " & SetId(.Month, 2) & " năm " & .Year.ToString
+                sNgay = "Ngày " & vStrings.SetId(.Day, 2) & " tháng " & vStrings.SetId(.Month, 2) & " năm " & .Year.ToString
             End With
         Else
             sNgay = "Từ ngày " + txtNgayBD.VNDate & " Đến ngày " + txtNgayKT.VNDate

@@ -40,14 +40,14 @@ Public Class frmBenhNhan
         ' closing.
         On Error Resume Next
         If CurrentId <> "" Then
-            result = FindItem(lstParent, CurrentId)
+            result = mListView.FindItem(lstParent, CurrentId)
         End If
         If result >= 0 Then
-            ModifyItem(lstParent, result, txtMaBN.Text.Trim, _
+            mListView.ModifyItem(lstParent, result, txtMaBN.Text.Trim, _
                     txtTenBN.Text.Trim, _
                     txtTuoi.Text, txtDiaChi.Text, txtDienThoai.Text, txtNgayBD.VNDate)
         Else
-            AddItem(lstParent, 0, txtMaBN.Text.Trim, _
+            mListView.AddItem(lstParent, 0, txtMaBN.Text.Trim, _
                   txtTenBN.Text.Trim, _
                   txtTuoi.Text, txtDiaChi.Text, txtDienThoai.Text, txtNgayBD.VNDate)
         End If
@@ -293,15 +293,15 @@ Public Class frmBenhNhan
             ' After an insert CurrentId is still empty, so result stays -1 and a new row is added
             ' to the parent list.
             If CurrentId <> "" Then
-                result = FindItem(lstParent, CurrentId)
+                result = mListView.FindItem(lstParent, CurrentId)
             End If
             If result >= 0 Then
-                ModifyItem(lstParent, result, txtMaBN.Text.Trim, _
+                mListView.ModifyItem(lstParent, result, txtMaBN.Text.Trim, _
                         txtTenBN.Text.Trim, _
                         txtTuoi.Text, txtDiaChi.Text, txtDienThoai.Text, txtNgayBD.Text)
 
             Else
-                AddItem(lstParent, 0, txtMaBN.Text.Trim, _
+                mListView.AddItem(lstParent, 0, txtMaBN.Text.Trim, _
                         txtTenBN.Text.Trim, _
                         txtTuoi.Text, txtDiaChi.Text, txtDienThoai.Text, txtNgayBD.Text)
             End If

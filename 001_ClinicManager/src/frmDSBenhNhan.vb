@@ -37,7 +37,7 @@ Public Class frmDSBenhNhan
         Dim strDue As String
         CheckDenyDel = False
 
-        strDue = vSQL(itemid, "")
+        strDue = vStrings.vSQL(itemid, "")
         ' An empty itemid makes InStr return 1, so it counts as protected and cannot be deleted.
         If InStr(strListDenyDel, itemid) > 0 Then CheckDenyDel = True
 
@@ -46,10 +46,10 @@ Public Class frmDSBenhNhan
     Public Function DeleteItem(ByVal itemid As String) As String
         Dim SQL As String
         Dim result As String
-        SQL = "DELETE FROM BenhNhan WHERE MaBN=" & vSQL(itemid)
+        SQL = "DELETE FROM BenhNhan WHERE MaBN=" & vStrings.vSQL(itemid)
         result = ExcuteSQL(SQL)
 
-        SQL = "DELETE FROM BenhNhanCT WHERE MaBN=" & vSQL(itemid)
+        SQL = "DELETE FROM BenhNhanCT WHERE MaBN=" & vStrings.vSQL(itemid)
         result = ExcuteSQL(SQL)
         DeleteItem = result
     End Function
@@ -144,7 +144,7 @@ Public Class frmDSBenhNhan
             Exit Sub
         End If
 
-        rslt = MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", Buttons.yesNo)
+        rslt = MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", Buttons.vbYesNo)
         ' Only an explicit Yes continues; No or closing the box cancels.
         If rslt <> MsgBoxResult.Yes Then Exit Sub
 
@@ -156,7 +156,7 @@ Public Class frmDSBenhNhan
             MgBox("Bệnh nhân đã được xoá")
             ' The row is removed locally instead of reloading, so the remaining order stays as
             ' listed.
-            RemoveItem(Me.lstBenhNhan, Me.lstBenhNhan.SelectedIndices(0))
+            mListView.RemoveItem(Me.lstBenhNhan, Me.lstBenhNhan.SelectedIndices(0))
             Me.lstBenhNhan.Focus()
         End If
     End Sub

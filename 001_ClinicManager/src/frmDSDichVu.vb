@@ -98,7 +98,7 @@ Public Class frmDSDichVu
         Dim fr As New frmDichVu
 
         If cGeneral.cPhanQuyenCT.Items("TaoMoiDV").Value = 0 Then
-            msg.MgBox("Bạn không có quyền tạo mới dịch vụ", Buttons.btnOK, "Thông báo", IconValue.None, False)
+            msg.MgBox("Bạn không có quyền tạo mới dịch vụ", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
             Exit Sub
         End If
 
@@ -118,7 +118,7 @@ Public Class frmDSDichVu
         Dim fr As frmDichVu
 
         If cGeneral.cPhanQuyenCT.Items("SuaDoiDV").Value = 0 Then
-            msg.MgBox("Bạn không có quyền sửa đổi dịch vụ", Buttons.btnOK, "Thông báo", IconValue.None, False)
+            msg.MgBox("Bạn không có quyền sửa đổi dịch vụ", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
             Exit Sub
         End If
 
@@ -141,23 +141,23 @@ Public Class frmDSDichVu
         Dim cnfr As Long
 
         If cGeneral.cPhanQuyenCT.Items("XoaDV").Value = 0 Then
-            msg.MgBox("Bạn không có quyền xoá dịch vụ", Buttons.btnOK, "Thông báo", IconValue.None, False)
+            msg.MgBox("Bạn không có quyền xoá dịch vụ", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
             Exit Sub
         End If
 
         If lstDichVu.SelectedItems.Count = 0 Then
-            msg.MgBox("Bạn chưa chọn bản ghi cần xoá", Buttons.btnOK, "Thông báo", IconValue.None, False)
+            msg.MgBox("Bạn chưa chọn bản ghi cần xoá", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
             Exit Sub
         End If
 
         ' Only the first selected row is deleted, even if several are selected.
         strCurID = lstDichVu.SelectedItems(0).Text
         If CheckDenyDel(strCurID) Then
-            msg.MgBox("Danh mục vừa chọn không được phép xoá, hãy kiểm tra lại.", Buttons.btnOK, "Thông báo", IconValue.None, False)
+            msg.MgBox("Danh mục vừa chọn không được phép xoá, hãy kiểm tra lại.", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
             Exit Sub
         End If
 
-        cnfr = msg.MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", Buttons.btnYesNo, "Thông báo", IconValue.None, False)
+        cnfr = msg.MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", Buttons.vbYesNo, "Thông báo", IconValue.vbNone, False)
         ' Any answer other than Yes cancels the delete.
         If cnfr <> vbYes Then
             Exit Sub
@@ -168,7 +168,7 @@ Public Class frmDSDichVu
         ' failure the list still matches the database.
         If strResult = "" Then
             'Hiện thông tin đã xoá
-            msg.MgBox("Dịch vụ đã được xoá", Buttons.btnOK, "Thông báo", IconValue.None, False)
+            msg.MgBox("Dịch vụ đã được xoá", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
             'Xoá bản ghi ở listview
             mListView.RemoveItem(lstDichVu, lstDichVu.SelectedIndices(0))
             lstDichVu.Focus()

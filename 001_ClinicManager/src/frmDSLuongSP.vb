@@ -92,14 +92,14 @@ Public Class frmDSLuongSP
         Dim sError As String
         Dim sItemID As String
         If lstDichVu.SelectedItems.Count = 0 Then
-            msg.MgBox("Bạn chưa chọn bản ghi cần xoá", vLibrary.Buttons.OkOnly, "Thông báo", , False)
+            msg.MgBox("Bạn chưa chọn bản ghi cần xoá", vLibrary.Buttons.vbOKOnly, "Thông báo", , False)
         Else
             sItemID = lstDichVu.SelectedItems(0).SubItems(5).Text
-            result = msg.MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", vLibrary.Buttons.YesNo, "Thông báo", , False)
-            If result <> vLibrary.Result.Yes Then Exit Sub
+            result = msg.MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", vLibrary.Buttons.vbYesNo, "Thông báo", , False)
+            If result <> MsgBoxResult.Yes Then Exit Sub
             sError = DeleteItem(sItemID)
             If sError = "" Then
-                msg.MgBox("Dịch vụ đã được xoá", vLibrary.Buttons.OkOnly, "Thông báo", , False)
+                msg.MgBox("Dịch vụ đã được xoá", vLibrary.Buttons.vbOKOnly, "Thông báo", , False)
                 ' The row is removed from the list only when the delete returned no error; the
                 ' list is not reloaded.
                 mListView.RemoveItem(lstDichVu, lstDichVu.SelectedIndices(0))

@@ -70,12 +70,12 @@ Public Class frmDSPhieuKham
         ' The first status entry, "Tất cả", gives -1 and adds no filter; "Đang khám" gives 0,
         ' "Hoàn tất" 1 and "Phiếu Huỷ" 2.
         TrangThai = txtTrangThai.SelectedIndex - 1
-        sSQL = InsertPre(sSQL, "NgayKham>=" & vSQL(sFromDate, "D"))
-        sSQL = InsertPre(sSQL, "NgayKham<=" & vSQL(sToDate, "D"))
+        sSQL = InsertPre(sSQL, "NgayKham>=" & vStrings.vSQL(sFromDate, "D"))
+        sSQL = InsertPre(sSQL, "NgayKham<=" & vStrings.vSQL(sToDate, "D"))
         If TrangThai >= 0 Then
             sSQL = InsertPre(sSQL, "TrangThai=" & TrangThai)
         End If
-        ViewInfo(lstPhieuKham, sSQL, 0, "SOPHIEU", "HoTen", "Tuoi", "#NgayKham", "TenCTV", "+SoTien", _
+        mListView.ViewInfo(lstPhieuKham, sSQL, 0, "SOPHIEU", "HoTen", "Tuoi", "#NgayKham", "TenCTV", "+SoTien", _
                 "+GiamTru", "MaPK", "+TienCTV")
         SqlFilter = sSQL
         ' Selecting the first row gives Edit and Delete a target without a click; an empty result
@@ -92,10 +92,10 @@ Public Class frmDSPhieuKham
     ''' </summary>
     Public Function DeleteItem(ByVal itemid As String) As String
         Dim sSQL, Rs As String
-        sSQL = "DELETE FROM PhieuKhamCT WHERE MaPK=" & vSQL(itemid)
+        sSQL = "DELETE FROM PhieuKhamCT WHERE MaPK=" & vStrings.vSQL(itemid)
         Rs = ExcuteSQL(sSQL)
         If Rs = "" Then
-            sSQL = "DELETE FROM PhieuKham WHERE MaPK=" & vSQL(itemid)
+            sSQL = "DELETE FROM PhieuKham WHERE MaPK=" & vStrings.vSQL(itemid)
             Rs = ExcuteSQL(sSQL)
         End If
         Return Rs
@@ -136,7 +136,7 @@ Public Class frmDSPhieuKham
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         ' Creating a slip needs the TaoMoiPK right; a value of 0 stops here before any form opens.
         If cPhanQuyenCT.Items("TaoMoiPK").Value = 0 Then
-            MgBox("Bạn không có quyền tạo mới phiếu khám bệnh", vLibrary.Buttons.OKOnly, "Thông báo", vLibrary.IconValue.Information, False)
+            MgBox("Bạn không có quyền tạo mới phiếu khám bệnh", vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbInformation, False)
             Exit Sub
         End If
 
@@ -211,7 +211,7 @@ Public Class frmDSPhieuKham
         Dim Rs As String
         Dim ItemId As String
         If lstPhieuKham.SelectedItems.Count = 0 Then
-            MgBox("Bạn chưa chọn bản ghi cần xoá", vLibrary.Buttons.OKOnly)
+            MgBox("Bạn chưa chọn bản ghi cần xoá", vLibrary.Buttons.vbOKOnly)
             Exit Sub
         End If
         ' The checks run in this order: selection, XoaPK right, record lock, then confirmation, so
@@ -225,7 +225,7 @@ Public Class frmDSPhieuKham
         If CheckLocked("PHIEUKHAM", "MAPK", ItemId, "") = 1 Then
             Exit Sub
         End If
-        resule = MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", vLibrary.Buttons.Yes_No)
+        resule = MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", vLibrary.Buttons.vbYesNo)
         If resule <> MsgBoxResult.Yes Then
             Exit Sub
         End If
@@ -233,7 +233,7 @@ Public Class frmDSPhieuKham
         If Rs = "" Then
             MgBox("Phiếu khám đã được xoá")
             ' The row is removed from the list only after both deletes succeed.
-            RemoveItem(lstPhieuKham, lstPhieuKham.SelectedIndices(0))
+            mListView.RemoveItem(lstPhieuKham, lstPhieuKham.SelectedIndices(0))
             lstPhieuKham.Focus()
         End If
 
@@ -273,7 +273,7 @@ Public Class frmDSPhieuKham
         Dim iIndex As Integer
         FieldName = GetCbItem(txtField)
         If FieldName = "MABN" Then
-            SelectIndex = FindItem(lstPhieuKham, txtValue.Text.Trim)
+            SelectIndex = mListView.FindItem(lstPhieuKham, txtValue.Text.Trim)
             If SelectIndex > 0 Then
                 lstPhieuKham.Items(SelectIndex).Selected = True
             Else

@@ -47,7 +47,7 @@ Public Class frmDSPhieuThu
         Sql = vSQL.InsertPre(Sql, "NgayPS<=" & vStrings.vSQL(NgayKT, "D"))
 
 
-        mListView.ViewInfo(lstPhieuKham, Sql, , "SOCT", "#NgayPS", "NoiDung", "TenKH", "+SoTien", "MaPhieu")
+        mListView.ViewInfo(lstPhieuKham, Sql, 0, "SOCT", "#NgayPS", "NoiDung", "TenKH", "+SoTien", "MaPhieu")
         SqlFilter = Sql
         If lstPhieuKham.Items.Count > 0 Then
             lstPhieuKham.Focus()
@@ -98,7 +98,7 @@ Public Class frmDSPhieuThu
         Dim frm As New frmPhieuThu
         ' A permission value of 0 blocks creation before the dialog is shown.
         If cPhanQuyenCT.Items("TaoMoiPT").Value = 0 Then
-            msg.MgBox("Bạn không có quyền tạo mới phiếu thu chi", Buttons.OK, "Thông báo")
+            msg.MgBox("Bạn không có quyền tạo mới phiếu thu chi", Buttons.vbOKOnly, "Thông báo")
             Return
         End If
 
@@ -133,11 +133,11 @@ Public Class frmDSPhieuThu
         Dim ItemId As String
         Dim rc As String
         If lstPhieuKham.SelectedItems.Count = 0 Then
-            msg.MgBox("Bạn chưa chọn bản ghi cần xoá", Buttons.OK, "Thông báo")
+            msg.MgBox("Bạn chưa chọn bản ghi cần xoá", Buttons.vbOKOnly, "Thông báo")
             Return
         End If
         If cPhanQuyenCT.Items("XoaPK").Value = 0 Then
-            msg.MgBox("Bạn không có quyền xoá phiếu thu chi", Buttons.OK, "Thông báo")
+            msg.MgBox("Bạn không có quyền xoá phiếu thu chi", Buttons.vbOKOnly, "Thông báo")
             Return
         End If
 
@@ -148,7 +148,7 @@ Public Class frmDSPhieuThu
         If CheckLocked("PHIEUTHU", "MAPHIEU", ItemId) = 1 Then Return
 
 
-        If msg.MgBox("Bạn có đồng ý xoá bản ghi đang chọn không ", Buttons.YesNo, "Thông báo") <> vbYes Then
+        If msg.MgBox("Bạn có đồng ý xoá bản ghi đang chọn không ", Buttons.vbYesNo, "Thông báo") <> vbYes Then
             Return
         End If
 
@@ -156,7 +156,7 @@ Public Class frmDSPhieuThu
         ' DeleteItem returns an empty string on success. Any other result leaves the list
         ' unchanged.
         If rc = "" Then
-            msg.MgBox("Phiếu đã được xoá", Buttons.OK, "Thông báo")
+            msg.MgBox("Phiếu đã được xoá", Buttons.vbOKOnly, "Thông báo")
             ' Only the deleted row is removed, so the list is not reloaded.
             mListView.RemoveItem(lstPhieuKham, lstPhieuKham.SelectedIndices(0))
             lstPhieuKham.Focus()
@@ -189,13 +189,13 @@ Public Class frmDSPhieuThu
         Dim key As String
         Dim rIndex As Integer
         Dim ikey As Integer
-        key = GetCbItem(txtField)
+        key = clsCombo.GetCbItem(txtField)
         If key = "SOCT" Then
             rIndex = mListView.FindItem(lstPhieuKham, txtValue.Text.Trim, 0)
             If rIndex > 0 Then
                 lstPhieuKham.Items(rIndex).Selected = True
             Else
-                msg.MgBox("Không tìm phiếu có Số chứng từ " & txtValue.Text, Buttons.OK, "Thông báo")
+                msg.MgBox("Không tìm phiếu có Số chứng từ " & txtValue.Text, Buttons.vbOKOnly, "Thông báo")
 
             End If
         End If
@@ -213,7 +213,7 @@ Public Class frmDSPhieuThu
             If rIndex >= 0 Then
                 lstPhieuKham.Items(rIndex).Selected = True
             Else
-                msg.MgBox("Không tìm thấy phiếu có họ tên là  " & txtValue.Text, Buttons.OK, "Thông báo")
+                msg.MgBox("Không tìm thấy phiếu có họ tên là  " & txtValue.Text, Buttons.vbOKOnly, "Thông báo")
                 ' When nothing more is found, the selection goes back to the first row, so the
                 ' next search starts from the top.
                 If lstPhieuKham.Items.Count > 0 Then lstPhieuKham.Items(0).Selected = True

@@ -55,7 +55,7 @@ Public Class frmDichVu
     End Function
     Public Sub ViewItem(ByVal itemid As String)
         Dim sqlstr As String = "" : Dim dt As DataTable = Nothing
-        sqlstr = "SELECT * FROM DichVu WHERE MADV=" & vSQL(itemid)
+        sqlstr = "SELECT * FROM DichVu WHERE MADV=" & vStrings.vSQL(itemid)
         dt = OpenTable(sqlstr, "DichVu")
         ' If no row matches, the fields keep their old values and CurrentId is left unchanged.
         If dt.Rows.Count > 0 Then
@@ -82,7 +82,7 @@ Public Class frmDichVu
         SaveData = True
         Dim sqlCmd As String = "" : Dim errString As String = ""
         If itemid = "" Then
-            sqlCmd = "INSERT INTO DichVu(MaDV) VALUES(" & vSQL(txtMaDV.Text) & ")"
+            sqlCmd = "INSERT INTO DichVu(MaDV) VALUES(" & vStrings.vSQL(txtMaDV.Text) & ")"
             sqlCmd = SqlInsert(sqlCmd, "TenDV", txtTenDV.Text)
             sqlCmd = SqlInsert(sqlCmd, "MaLoaiDV", txtMaLoaiDV.SelectedValue)
             sqlCmd = SqlInsert(sqlCmd, "DonGia", txtDonGia.Value)
@@ -99,7 +99,7 @@ Public Class frmDichVu
             sqlCmd = SqlInsert(sqlCmd, "TDVT", txtTDVT.Text)
 
         Else
-            sqlCmd = "UPDATE DichVu SET MaDV=" & vSQL(txtMaDV.Text) & "WHERE MaDV=" & vSQL(itemid)
+            sqlCmd = "UPDATE DichVu SET MaDV=" & vStrings.vSQL(txtMaDV.Text) & "WHERE MaDV=" & vStrings.vSQL(itemid)
             sqlCmd = SqlUpdate(sqlCmd, "TenDV", txtTenDV.Text)
             sqlCmd = SqlUpdate(sqlCmd, "MaLoaiDV", txtMaLoaiDV.SelectedValue)
             sqlCmd = SqlUpdate(sqlCmd, "DonGia", txtDonGia.Value)
@@ -128,7 +128,7 @@ Public Class frmDichVu
         ' Asks about saving only for an unsaved new entry that already has a code and a name. The
         ' silent check means closing never shows a validation message.
         If btnNew.Enabled = False And CurrentId = "" And ValidControl(False) Then
-            Dim ret As Int64 = MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", vLibrary.Buttons.YesNo)
+            Dim ret As Int64 = MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", vLibrary.Buttons.vbYesNo)
             If ret = Windows.Forms.DialogResult.Yes Then btnSave_Click(sender, e)
         End If
     End Sub
@@ -159,15 +159,15 @@ Public Class frmDichVu
             lblMsg.Text = IIf(btnNew.Enabled, "Đã được sửa thành công", "Đã thêm thành công")
             ' A new entry leaves nIndex at -1, so it is added at the top of the calling list. An
             ' edited one replaces its row there.
-            If CurrentId <> "" Then nIndex = FindItem(lstParent, CurrentId)
+            If CurrentId <> "" Then nIndex = mListView.FindItem(lstParent, CurrentId)
             If nIndex >= 0 Then
-                ModifyItem(lstParent, nIndex, _
+                mListView.ModifyItem(lstParent, nIndex, _
                 txtMaDV.Text.Trim, txtTenDV.Text.Trim, _
                 txtDonGia.Text, txtDonGiaBH.Text, txtTiLeLuongSP.Text, _
                 txtMaLoaiDV.SelectedValue, IIf(txtBaoHiem.SelectedIndex = 1, "Có", "Không"), txtMaKhoa.SelectedValue)
 
             Else
-                AddItem(lstParent, 0, _
+                mListView.AddItem(lstParent, 0, _
                 txtMaDV.Text.Trim, txtTenDV.Text.Trim, _
                 txtDonGia.Text, txtDonGiaBH.Text, txtTiLeLuongSP.Text, _
                 txtMaLoaiDV.SelectedValue, IIf(txtBaoHiem.SelectedIndex = 1, "Có", "Không"), txtMaKhoa.SelectedValue)

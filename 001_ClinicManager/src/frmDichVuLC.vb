@@ -18,7 +18,7 @@ Public Class frmDichVuLC
             Key = lstDichVu.Items(i).SubItems(0).Text
             ' The source list holds the service code in column 1, and its quantity, price and
             ' MAPKCT in columns 3, 4 and 8.
-            fIndex = FindItem(lstSource, Key, 1)
+            fIndex = mListView.FindItem(lstSource, Key, 1)
             If fIndex >= 0 Then
                 With lstDichVu.Items(i)
                     .Checked = True
@@ -65,7 +65,7 @@ Public Class frmDichVuLC
         tbl = OpenTable(SQL, "NhomCV_CT", False)
         For row = 0 To tbl.Rows.Count - 1
             MADV = CString(tbl.Rows(row)("MADV"))
-            FoundIndex = FindItem(lstDichVu, MADV, 0)
+            FoundIndex = mListView.FindItem(lstDichVu, MADV, 0)
             If FoundIndex >= 0 Then
                 lstDichVu.Items(FoundIndex).Checked = True
             End If
@@ -91,7 +91,7 @@ Public Class frmDichVuLC
         For i = 0 To idx
             listItem = lstDichVu.Items(i)
             If listItem.Checked Then
-                DonGia = vLibrary.ToNumber(listItem.SubItems(3).Text)
+                DonGia = vLibrary.vConvert.ToNumber(listItem.SubItems(3).Text)
                 SoLuong = CDouble(listItem.SubItems(2).Text, 0)
                 TongTien = TongTien + SoLuong * DonGia
             End If
@@ -201,8 +201,8 @@ Public Class frmDichVuLC
                     ' The source list loses the row only when the delete succeeded, so it stays in
                     ' step with the table.
                     If Err = "" Then
-                        FoundIndex = FindItem(lstSource, MAPKCT, 8)
-                        RemoveItem(lstSource, FoundIndex)
+                        FoundIndex = mListView.FindItem(lstSource, MAPKCT, 8)
+                        mListView.RemoveItem(lstSource, FoundIndex)
                     End If
                 End If
             End If
@@ -232,7 +232,7 @@ Public Class frmDichVuLC
             If arr.Length > 0 Then
                 For x = 0 To arr.Length - 1
                     strNum = arr(x)
-                    idx = FindItem(lstDichVu, strNum, 0)
+                    idx = mListView.FindItem(lstDichVu, strNum, 0)
                     If idx >= 0 Then
                         lstDichVu.Items(idx).Checked = True
                     End If

@@ -163,7 +163,7 @@ Public Class frmDichVuLC1
         ret = vADO.ExcuteSQL(sql, "")
         If ret <> "" Then
             n = 0
-            msg.MgBox("Không thể lưu được dữ liệu. Lỗi là " & ret, Buttons.OK, "Thông báo", IconValue.Information, False)
+            msg.MgBox("Không thể lưu được dữ liệu. Lỗi là " & ret, Buttons.vbOKOnly, "Thông báo", IconValue.vbInformation, False)
         End If
         Return n
     End Function

@@ -48,7 +48,7 @@ Partial Public Class frmKhoaCT
                 mTextKetQua = IIf(mTextKetQua = "", mItemCheck.Desciption, mTextKetQua & "," & mItemCheck.Desciption)
             End If
         Next
-        msg.MgBox("Các " & mTextKetQua & " đã được khoá thành công.", Buttons.OK, "Thông báo", IconValue.None, False)
+        msg.MgBox("Các " & mTextKetQua & " đã được khoá thành công.", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
     End Sub
 
     Private Sub btnUnLocked_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnLocked.Click
@@ -64,6 +64,6 @@ Partial Public Class frmKhoaCT
                 mTextKetQua = IIf(mTextKetQua = "", mItemCheck.Desciption, mTextKetQua & "," & mItemCheck.Desciption)
             End If
         Next
-        msg.MgBox("Các " & mTextKetQua & " đã được mở khoá thành công.", Buttons.OK, "Thông báo", IconValue.None, False)
+        msg.MgBox("Các " & mTextKetQua & " đã được mở khoá thành công.", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
     End Sub
 End Class

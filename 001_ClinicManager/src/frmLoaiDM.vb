@@ -45,7 +45,7 @@ Public Class frmLoaiDM
             Valid = False
         End If
         If ShowMsg And Not Valid Then
-            vLibrary.msg.MgBox(msg, vLibrary.Buttons.OKOnly, "Thông báo", vLibrary.IconValue.None, False)
+            vLibrary.msg.MgBox(msg, vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
         End If
         Return Valid
     End Function
@@ -84,7 +84,7 @@ Public Class frmLoaiDM
         ' A non-empty return is taken as the error text.
         If msgError <> "" Then
             ok = False
-            vLibrary.msg.MgBox("Không thể lưu được dữ liệu. Lỗi là:" + vADO.GetErrorString(msgError, ""), vLibrary.Buttons.OKOnly, "Thông báo", vLibrary.IconValue.None, False)
+            vLibrary.msg.MgBox("Không thể lưu được dữ liệu. Lỗi là:" + vADO.GetErrorString(msgError, ""), vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
         End If
         Return ok
     End Function
@@ -115,7 +115,7 @@ Public Class frmLoaiDM
     Private Sub frmLoaiDM_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Dong bieu mau
         If btnNew.Enabled = False And CurrentId = "" And ValidControl(False) Then
-            Dim msg As Long = vLibrary.msg.MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", vLibrary.Buttons.YesNo, "Thông báo", vLibrary.IconValue.None, False)
+            Dim msg As Long = vLibrary.msg.MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", vLibrary.Buttons.vbYesNo, "Thông báo", vLibrary.IconValue.vbNone, False)
             If msg = vbYes Then
                 btnSave_Click(sender, e)
             End If
@@ -189,7 +189,7 @@ Public Class frmLoaiDM
 
         ' Kiem tra nguoi dung co luu lai du lieu vua nhap khong?
         If CurrentId = "" And ValidControl(False) Then
-            Dim msg As Long = vLibrary.msg.MgBox("Bạn có muốn ghi lại dữ liệu vừa nhập không?", vLibrary.Buttons.YesNo, "Thông báo", vLibrary.IconValue.None, False)
+            Dim msg As Long = vLibrary.msg.MgBox("Bạn có muốn ghi lại dữ liệu vừa nhập không?", vLibrary.Buttons.vbYesNo, "Thông báo", vLibrary.IconValue.vbNone, False)
             If msg = vbYes Then
                 btnSave_Click(sender, e)
             End If
@@ -251,15 +251,15 @@ Public Class frmLoaiDM
         Dim msg As Long
         ' Kiem tra xem co chon mau tin can xoa hay chua?
         If lstLoaiDM.SelectedItems.Count = 0 Then
-            vLibrary.msg.MgBox("Bạn chưa chọn bản ghi cần xoá", vLibrary.Buttons.OKOnly, "Thông báo", vLibrary.IconValue.None, False)
+            vLibrary.msg.MgBox("Bạn chưa chọn bản ghi cần xoá", vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
             Exit Sub
         End If
         ' Kiem tra xem mau tin co duoc phep xoa hay khong?
         If CheckDenyDel(CurrentId) Then
-            vLibrary.msg.MgBox("Danh mục vừa chọn không được phép xoá, hãy kiểm tra lại.", vLibrary.Buttons.OKOnly, "Thông báo", vLibrary.IconValue.None, False)
+            vLibrary.msg.MgBox("Danh mục vừa chọn không được phép xoá, hãy kiểm tra lại.", vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
             Exit Sub
         End If
-        msg = vLibrary.msg.MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", vLibrary.Buttons.YesNo, "Thông báo", vLibrary.IconValue.None, False)
+        msg = vLibrary.msg.MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", vLibrary.Buttons.vbYesNo, "Thông báo", vLibrary.IconValue.vbNone, False)
         If msg = vbYes Then
             ok = DeleteItem(CurrentId)
             ' An empty return means the delete succeeded. The list row is removed only then.

@@ -99,7 +99,7 @@ Public Class frmLoaiDV
     Private Sub frmLoaiDV_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Not btnNew.Enabled And CurrentId = "" And ValidControl(False) Then
             Dim Ret As Long
-            Ret = MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", Buttons.YesNo)
+            Ret = MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", Buttons.vbYesNo)
             Select Case Ret
                 Case 6 'msgyes
                     btnSave_Click(sender, e)
@@ -120,7 +120,7 @@ Public Class frmLoaiDV
     End Sub
 
     Private Sub frmLoaiDV_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ViewInfo(lstLoaiDV, "SELECT * FROM LoaiDV ORDER BY MALOAIDV", 0, New String() {"MALOAIDV", "TENLOAIDV"})
+        mListView.ViewInfo(lstLoaiDV, "SELECT * FROM LoaiDV ORDER BY MALOAIDV", 0, New String() {"MALOAIDV", "TENLOAIDV"})
 
         InitForm(Me)
 
@@ -133,7 +133,7 @@ Public Class frmLoaiDV
                 lstLoaiDV.Focus()
             Else
                 int1 = -1
-                int1 = FindItem(lstLoaiDV, CurrentId)
+                int1 = mListView.FindItem(lstLoaiDV, CurrentId)
                 If int1 >= 0 Then
                     lstLoaiDV.Items(int1).Selected = True
                     lstLoaiDV.Focus()
@@ -158,7 +158,7 @@ Public Class frmLoaiDV
         ' also runs when the selection is cleared, since the event fires then too.
         If CurrentId = "" And ValidControl(False) Then
             Dim Ret As Long
-            Ret = MgBox("Bạn có muốn ghi lại dữ liệu vừa nhập không?", Buttons.YesNo)
+            Ret = MgBox("Bạn có muốn ghi lại dữ liệu vừa nhập không?", Buttons.vbYesNo)
             Select Case Ret
                 Case 6 'msgYes
                     btnSave_Click(sender, e)
@@ -183,14 +183,14 @@ Public Class frmLoaiDV
             lblMsg.Text = IIf(btnNew.Enabled, "Đã được sửa thành công", "Đã thêm thành công")
 
             If CurrentId <> "" Then
-                pos = FindItem(lstLoaiDV, CurrentId)
+                pos = mListView.FindItem(lstLoaiDV, CurrentId)
             End If
 
             If pos >= 0 Then
-                ModifyItem(lstLoaiDV, pos, New String() {txtMaLoaiDV.Text.Trim, txtTenLoaiDV.Text.Trim})
+                mListView.ModifyItem(lstLoaiDV, pos, New String() {txtMaLoaiDV.Text.Trim, txtTenLoaiDV.Text.Trim})
             Else
                 ' New rows go to the top of the list rather than into code order.
-                AddItem(lstLoaiDV, 0, New String() {txtMaLoaiDV.Text.Trim, txtTenLoaiDV.Text.Trim})
+                mListView.AddItem(lstLoaiDV, 0, New String() {txtMaLoaiDV.Text.Trim, txtTenLoaiDV.Text.Trim})
             End If
             If CurrentId = "" Then
                 btnNew.Enabled = True
@@ -219,7 +219,7 @@ Public Class frmLoaiDV
         End If
         Dim Ret As Long
         Dim errstring As String
-        Ret = MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", Buttons.YesNo)
+        Ret = MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", Buttons.vbYesNo)
         Select Case Ret
             Case 6 'MsgYes
                 ' Deletes by CurrentId, which SelectedIndexChanged sets to the selected row's
@@ -227,7 +227,7 @@ Public Class frmLoaiDV
                 errstring = Me.DeleteItem(CurrentId)
                 If errstring = "" Then
                     lblMsg.Text = "Bản ghi đã được xoá"
-                    RemoveItem(lstLoaiDV, lstLoaiDV.SelectedIndices(0))
+                    mListView.RemoveItem(lstLoaiDV, lstLoaiDV.SelectedIndices(0))
                     lstLoaiDV.Focus()
                     If lstLoaiDV.Items.Count = 0 Then
                         ClearControl()

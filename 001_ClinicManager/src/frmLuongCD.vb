@@ -41,7 +41,7 @@ Public Class frmLuongCD
         ssql = "SELECT MABS,NgayTD,Tile,GhiChu FROM TiLeLuongCD"
         If ds.HasChanges() Then
 
-            i = MgBox("Dữ liệu đã thay đổi bạn có muốn ghi lại không?", Buttons.YesNo, "Thông báo", IconValue.None, False)
+            i = MgBox("Dữ liệu đã thay đổi bạn có muốn ghi lại không?", Buttons.vbYesNo, "Thông báo", IconValue.vbNone, False)
             If i = vbYes Then
                 ThongBao = vADO.SaveData(ssql, ds, "TiLeLuongCD")
                 ' A non-empty message means the save failed, so the form stays open with the edits
@@ -66,10 +66,10 @@ Public Class frmLuongCD
         Dim tencot As String
         tencot = dtgLuongCD.Columns(e.ColumnIndex).Name
         If tencot = "clNgayTD" Then
-            MgBox("Ngày tháng nhập không hợp lê, hãy nhập theo định dạng dd/mm/yyy", Buttons.OK, "Thông báo", IconValue.None, False)
+            MgBox("Ngày tháng nhập không hợp lê, hãy nhập theo định dạng dd/mm/yyy", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
         End If
         If tencot = "clTiLe" Then
-            MgBox("Tỉ lệ nhập không phải là số, hãy nhập lại", Buttons.OK, "Thông báo", IconValue.None, False)
+            MgBox("Tỉ lệ nhập không phải là số, hãy nhập lại", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
         End If
     End Sub
 
@@ -82,7 +82,7 @@ Public Class frmLuongCD
         ssql = "SELECT MABS,NgayTD,Tile,GhiChu FROM TiLeLuongCD"
         ThongBao = vADO.SaveData(ssql, ds, "TiLeLuongCD")
         If ThongBao = "" Then
-            MgBox("Dữ liệu đã được ghi thành công", Buttons.OK, "Thông báo", IconValue.None, False)
+            MgBox("Dữ liệu đã được ghi thành công", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
         End If
     End Sub
 End Class

@@ -48,7 +48,7 @@ Partial Public Class frmLuongSP
         End If
 
         If ShowMsg And Not bValid Then
-            msg.MgBox(sMsg, Buttons.OKOnly, "Thông báo", IconValue.None, False)
+            msg.MgBox(sMsg, Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
         End If
 
         Return bValid
@@ -106,7 +106,7 @@ Partial Public Class frmLuongSP
         sError = vADO.ExcuteSQL(sSQL, "")
         If sError <> "" Then
             SaveData = False
-            msg.MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(sError, ""), Buttons.OKOnly, "Thông báo", IconValue.None, False)
+            msg.MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(sError, ""), Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
         End If
     End Function
 
@@ -119,7 +119,7 @@ Partial Public Class frmLuongSP
         ' focus. The close is never cancelled, even if the save fails.
         If Not btnNew.Enabled And CurrentId = "" And ValidControl(False) Then
             Dim intReturn As Long
-            intReturn = msg.MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", Buttons.YesNo, "Thông báo", IconValue.None, False)
+            intReturn = msg.MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", Buttons.vbYesNo, "Thông báo", IconValue.vbNone, False)
             If intReturn = MsgBoxResult.Yes Then
                 Call btnSave_Click(sender, e)
             End If

@@ -212,7 +212,7 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuKetThuc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuKetThuc.Click
-        Dim k As Long = vLibrary.msg.MgBox("Bạn có đồng ý thoát khỏi phần mềm không?", vbYesNo, "Thông báo", IconValue.None, False)
+        Dim k As Long = vLibrary.msg.MgBox("Bạn có đồng ý thoát khỏi phần mềm không?", vbYesNo, "Thông báo", IconValue.vbNone, False)
         ' The application exits only on Yes.
         If k = vbYes Then
             Application.Exit()
@@ -236,7 +236,7 @@ Public Class frmMain
                 End If
                 ' Relies on cPhanQuyenCT, which SetPermission fills after a login.
                 If cPhanQuyenCT("TaoMoiPK").Value = 0 Then
-                    vLibrary.msg.MgBox("Bạn không có quyền tạo mới phiếu khám bệnh", vbOKOnly, "Thông báo", IconValue.None, False)
+                    vLibrary.msg.MgBox("Bạn không có quyền tạo mới phiếu khám bệnh", vbOKOnly, "Thông báo", IconValue.vbNone, False)
                     Exit Sub
                 End If
                 ' Exam slips from the toolbar open as modal dialogs with an empty CurrentId and no
@@ -360,7 +360,7 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuOpenDatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenDatabase.Click
-        Dim obj As New vLibrary.frmOpenDatabase
+        Dim obj As New vLibrary.frmConnection
         obj.ShowDialog()
     End Sub
 

@@ -3,7 +3,7 @@ Public Class frmNhanVien
     Public CurrentId As String
 #Region "Các hàm cơ sở"
     Sub InitControl()
-        ViewInfo(lstNhanVien, "SELECT * FROM NhanVien ORDER BY MaNV", 0, "MaNV", "TENNV")
+        mListView.ViewInfo(lstNhanVien, "SELECT * FROM NhanVien ORDER BY MaNV", 0, "MaNV", "TENNV")
         ReadCmb(txtMaChucVu, "SELECT * FROM ChucVu", "TenChucVu", "MaChucVu", " ")
         ReadCmb(txtMaKhoa, "SELECT * FROM KhoaPB", "TenKhoa", "MaKhoa", " ")
     End Sub
@@ -196,11 +196,11 @@ Public Class frmNhanVien
             lblMsg.Text = IIf(btnNew.Enabled, "Đã được sửa thành công", "Đã thêm thành công")
             If CurrentId <> "" Then ItemIndex = mListView.FindItem(lstNhanVien, CurrentId)
             If ItemIndex >= 0 Then
-                ModifyItem(lstNhanVien, ItemIndex, New String() {txtMaNV.Text.Trim, txtTenNV.Text.Trim})
+                mListView.ModifyItem(lstNhanVien, ItemIndex, New String() {txtMaNV.Text.Trim, txtTenNV.Text.Trim})
             Else
                 ' A code not found in the list is added at the top, not in MaNV order. The order
                 ' is restored the next time the form loads.
-                AddItem(lstNhanVien, 0, New String() {txtMaNV.Text.Trim, txtTenNV.Text.Trim})
+                mListView.AddItem(lstNhanVien, 0, New String() {txtMaNV.Text.Trim, txtTenNV.Text.Trim})
             End If
             '4.Neu la them moi thi Cập nhật trạng thái, xóa các Control
             If CurrentId = "" Then
@@ -229,7 +229,7 @@ Public Class frmNhanVien
         If strError = "" Then
             lblMsg.Text = "Bản ghi đã được xoá"
             ' The list row is removed only after the database delete returns no error.
-            RemoveItem(lstNhanVien, lstNhanVien.SelectedIndices(0))
+            mListView.RemoveItem(lstNhanVien, lstNhanVien.SelectedIndices(0))
             lstNhanVien.Focus()
             ' When the last row is gone, the fields are cleared for a new entry.
             If lstNhanVien.Items.Count = 0 Then ClearControl()

@@ -57,7 +57,7 @@ Public Class frmNhomCV
         End If
         ErrMsg = vLibrary.vADO.ExcuteSQL(sSQL, "")
         If ErrMsg <> "" Then
-            vLibrary.msg.MgBox("Không thể ghi được dữ liệu, lỗi là:" & ErrMsg, vLibrary.Buttons.OKOnly, "Thông báo", vLibrary.IconValue.None, False)
+            vLibrary.msg.MgBox("Không thể ghi được dữ liệu, lỗi là:" & ErrMsg, vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
         End If
         WriteNhomCV = ErrMsg
     End Function
@@ -100,7 +100,7 @@ Public Class frmNhomCV
         ErrMsg = vLibrary.vADO.ExcuteSQL(sSQL, "")
         If ErrMsg <> "" Then
             WriteItem = 0
-            vLibrary.msg.MgBox("Không thể lưu được dữ liệu. Lỗi là " & ErrMsg, vLibrary.Buttons.OKOnly, "Thông báo", vLibrary.IconValue.None, False)
+            vLibrary.msg.MgBox("Không thể lưu được dữ liệu. Lỗi là " & ErrMsg, vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
         End If
     End Function
 
@@ -155,7 +155,7 @@ Public Class frmNhomCV
             vLibrary.vForms.ReadCmb(cboTenNhomCV, "SELECT MaNhomCV,TenNhomCV FROM NhomCV", "TenNhomCV", "MaNhomCV", " ")
             mStatus = "E"
         End If
-        vLibrary.msg.MgBox("Dữ liệu đã được ghi thành công", vLibrary.Buttons.OKOnly, "Thông báo", vLibrary.IconValue.None, False)
+        vLibrary.msg.MgBox("Dữ liệu đã được ghi thành công", vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
 
     End Sub
 

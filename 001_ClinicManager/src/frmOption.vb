@@ -27,7 +27,7 @@ Public Class frmOption
         vLibrary.vAppSetting.SetKeyValue("Config", "CompanyTel", Me.txtCompanyTel.Text, "")
         vLibrary.vAppSetting.SetKeyValue("Config", "CompanyTaxCode", Me.txtCompanyTaxCode.Text, "")
         vLibrary.vAppSetting.SetKeyValue("PhieuKham", "BanInPK", vLibrary.vConvert.CIng(Me.txtSoBanInPK.Text), "")
-        vLibrary.msg.MgBox("Cấu hình đã được ghi thành công", Buttons.OK, "Thông báo", IconValue.Info, False)
+        vLibrary.msg.MgBox("Cấu hình đã được ghi thành công", Buttons.vbOKOnly, "Thông báo", IconValue.vbInformation, False)
 
     End Sub
 

@@ -134,7 +134,7 @@ Partial Public Class frmPhieuKham
             bValid = False
         End If
         If ShowMsg And Not bValid Then
-            MgBox(sMsg, vLibrary.Buttons.OK, "Thông báo", vLibrary.IconValue.None, False)
+            MgBox(sMsg, vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
         End If
         Return bValid
     End Function
@@ -164,7 +164,7 @@ Partial Public Class frmPhieuKham
             End If
         End If
         If Not bValid And ShowMsg Then
-            MgBox(sMsg, vLibrary.Buttons.OK, "Thông báo", vLibrary.IconValue.None, False)
+            MgBox(sMsg, vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
         End If
         Return bValid
     End Function

@@ -97,7 +97,7 @@ Partial Public Class frmPhieuKham
         Dim NgayKham As String
         If itemid = "" Then
             NgayKham = vDateTime.FormatDate(txtNgayKham.Text, "", "B")
-            sCurr = vSql.MaxID("PhieuKham", "MaPK", 1, NgayKham, 8, "PC")
+            sCurr = MaxID1("PhieuKham", "MaPK", 1, NgayKham, 8, "PC")
             CurrentNo = vSql.MaxRecord("PhieuKham", "MABN", "") + 1
             ' The slip number is the highest numeric SoPhieu longer than four characters on the
             ' same exam date plus one, padded to five digits by SetId, so 00012 leads to 00013.

@@ -48,7 +48,7 @@ Partial Public Class frmPhieuKham
         Me.Cursor = Cursors.WaitCursor
         lblMsg.Text = "Đang in phiếu"
         NgayKham = txtNgayKham.Text
-        Dim Ngay As String = "Ngày " & SetId(NgayKham.Day, 2) & " tháng " & SetId(NgayKham.Month, 2) & " năm " & CString(NgayKham.Year)
+        Dim Ngay As String = "Ngày " & vStrings.SetId(NgayKham.Day, 2) & " tháng " & vStrings.SetId(NgayKham.Month, 2) & " năm " & CString(NgayKham.Year)
 
         ds = OpenDataSet(SQL, "PhieuKham", False)
         rpt.LoadReport(PathReport & ReptName)
@@ -83,7 +83,7 @@ Partial Public Class frmPhieuKham
         ' Asks only for a new, unsaved slip whose fields pass validation without messages. A
         ' declined or failed save still closes the form.
         If Not btnNew.Enabled And CurrentId = "" And ValidControl(False) Then
-            Mg = msg.MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", Buttons.YesNo, Msg:=0)
+            Mg = msg.MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", Buttons.vbYesNo, icon:=0)
             ' 6 is the Yes result.
             If Mg = 6 Then      'Chọn Yes
                 btnSave_Click(sender, e)
@@ -215,7 +215,7 @@ Partial Public Class frmPhieuKham
             If CurrentDetailId = 0 Then
                 If ValidDetailControl(False, True) Then
                     Dim Mg As Long
-                    Mg = msg.MgBox("Bạn có ghi lại dịch vụ vừa nhập không. Nếu có hãy nhấn nút Ghi", Buttons.YesNo, Msg:=0)
+                    Mg = msg.MgBox("Bạn có ghi lại dịch vụ vừa nhập không. Nếu có hãy nhấn nút Ghi", Buttons.vbYesNo, icon:=0)
                     If Mg = 6 Then      'Chọn Yes
                         tblDichVu.SelectedIndex = 1
                         Exit Sub
@@ -248,7 +248,7 @@ Partial Public Class frmPhieuKham
                 Dim strTmp() As String
                 ' Matches the row by the id in column 8. A new id has no row yet, so the line is
                 ' appended instead.
-                Dim p As Integer = FindItem(lstDichVu, CurrentDetailId, 8)
+                Dim p As Integer = mListView.FindItem(lstDichVu, CurrentDetailId, 8)
                 If p >= 0 Then
                     Lst = lstDichVu
                     ReDim strTmp(9)
@@ -263,7 +263,7 @@ Partial Public Class frmPhieuKham
                     strTmp(7) = txtTienSP.Text
                     strTmp(8) = CurrentDetailId
                     strTmp(9) = txtKhauTru.Value
-                    ModifyItem(Lst, p, strTmp)
+                    mListView.ModifyItem(Lst, p, strTmp)
                 Else
                     Lst = lstDichVu
                     ReDim strTmp(9)
@@ -277,7 +277,7 @@ Partial Public Class frmPhieuKham
                     strTmp(7) = txtTienSP.Text
                     strTmp(8) = CurrentDetailId
                     strTmp(9) = txtKhauTru.Value
-                    AddItem(Lst, 0, strTmp)
+                    mListView.AddItem(Lst, 0, strTmp)
                 End If
                 ' After a new line, focus returns to Add for the next one. After an edit, the list
                 ' is shown again.
@@ -308,7 +308,7 @@ Partial Public Class frmPhieuKham
             Dim Mg As Long
             ' This local hides the field, so deleting never changes the field's value.
             Dim CurrentDetailId As String
-            Mg = msg.MgBox("Bạn có đồng ý xoá dịch vụ đang chọn ra khỏi phiếu khám không?", Buttons.YesNo, Msg:=0)
+            Mg = msg.MgBox("Bạn có đồng ý xoá dịch vụ đang chọn ra khỏi phiếu khám không?", Buttons.vbYesNo, icon:=0)
             If Mg <> 6 Then Exit Sub
             CurrentDetailId = vLibrary.vConvert.ToNumber((lstDichVu.SelectedItems(0).SubItems(8)).Text)
             ' Rows with an id of zero or an unreadable id are not deleted.
@@ -451,7 +451,7 @@ Partial Public Class frmPhieuKham
         Else
             ' Sum of list column 7, e.g. rows of 20000 and 30000 give 50000. It is computed only
             ' when the collaborator changes.
-            txtTienCTV.Text = SummaryColumn(lstDichVu, 7)
+            txtTienCTV.Text = mListView.SummaryColumn(lstDichVu, 7)
         End If
     End Sub
 

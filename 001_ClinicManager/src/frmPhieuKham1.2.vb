@@ -12,6 +12,7 @@ Partial Public Class frmPhieuKham1
     Private WithEvents csMaDV As vLibrary.cSelItem
     Private WithEvents cMABN As vLibrary.cSelItem
     Private WithEvents cMABENH As vLibrary.cSelItem
+    Private sKeyName As String = "PhieuKham"
 
     Public Sub InitInfo()
         ReadCmb(txtLoaiBN, "SELECT * FROM LoaiBN", "TenLoaiBN", "MaLoaiBN")

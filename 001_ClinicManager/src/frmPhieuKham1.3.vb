@@ -151,7 +151,7 @@ Partial Public Class frmPhieuKham1
         If itemid = "" Then
             ' The new visit id is built from the visit date, so the date must already be valid.
             Dim mID As String = vDateTime.FormatDate(txtNgayKham.Text, "", "B")
-            newid = MaxID("PhieuKham", "MaPK", 1, mID, 8, "PC")
+            newid = MaxID1("PhieuKham", "MaPK", 1, mID, 8, "PC")
             ' The next slip number is the highest numeric SoPhieu longer than four characters plus
             ' one. Example: highest 00041 gives 42, and SetId then formats it to width 5.
             Dim NewSoPhieu As Long = MaxRecord("PhieuKham WHERE IsNumeric(SoPhieu)=TRUE AND LEN(SoPhieu)>4 ", "SoPhieu") + 1

@@ -28,7 +28,7 @@ Partial Public Class frmPhieuKham_XN
             End If
 
         End If
-        If isValid = False And ShowMsg Then vLibrary.msg.MgBox(msg, vLibrary.Buttons.OK, "Thông báo", vLibrary.IconValue.None, False)
+        If isValid = False And ShowMsg Then vLibrary.msg.MgBox(msg, vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
         Return isValid
     End Function
 
@@ -76,7 +76,7 @@ Partial Public Class frmPhieuKham_XN
             ' unchanged.
             mHasChange = False
         Else
-            vLibrary.msg.MgBox("Không tìm thấy phiếu có mã số " & itemid, vLibrary.Buttons.OK, "Thông báo", vLibrary.IconValue.None, False)
+            vLibrary.msg.MgBox("Không tìm thấy phiếu có mã số " & itemid, vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
         End If
         ' New stays disabled even when no slip was found.
         btnNew.Enabled = False
@@ -108,7 +108,7 @@ Partial Public Class frmPhieuKham_XN
         If itemid = "" Then
             MyDate = vDateTime.FormatDate(txtNgayKham.Text, "", "B")
             ' The new key is kept in mId and becomes CurrentId only after the insert succeeds.
-            mId = vSQL.MaxID("PhieuKham", "MaPK", 1, MyDate, 8, "PC")
+            mId = MaxID1("PhieuKham", "MaPK", 1, MyDate, 8, "PC")
 
             flag = vSQL.MaxRecord("PhieuKham", "MABN", "") + 1
             ' The next slip number is one above the highest numeric SoPhieu longer than four
@@ -169,7 +169,7 @@ Partial Public Class frmPhieuKham_XN
         mError = vADO.ExcuteSQL(mSql, "")
         If mError <> "" Then
             result = False
-            vLibrary.msg.MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(mError, ""), vLibrary.Buttons.OK, "Thông báo", vLibrary.IconValue.None, False)
+            vLibrary.msg.MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(mError, ""), vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
         Else
             ' Only a new slip sets CurrentId here, so detail saves and AddToListView use the new
             ' key.

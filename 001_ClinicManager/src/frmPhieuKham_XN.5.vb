@@ -20,7 +20,7 @@ Partial Public Class frmPhieuKham_XN
         If itemid = 0 Then
             ' Detail ids are numbered within one slip, so a detail row is identified by the pair
             ' MAPK and MAPKCT. The update and delete statements below filter on both.
-            newId = MaxRecord("PhieuKhamCT", "MAPKCT", "MAPK=" & vSQL(CurrentId)) + 1
+            newId = MaxRecord("PhieuKhamCT", "MAPKCT", "MAPK=" & vStrings.vSQL(CurrentId)) + 1
             SQL = "INSERT INTO PhieuKhamCT(MaPKCT) VALUES(" & newId & ")"
             SQL = SqlInsert(SQL, "MAPK", CurrentId, 0, 10)
             SQL = SqlInsert(SQL, "MADV", csMaDV.rId, 0, 10)
@@ -40,7 +40,7 @@ Partial Public Class frmPhieuKham_XN
             ' New details always start with TrangThai 0, and every update resets it to 0.
             SQL = SqlInsert(SQL, "TrangThai", 0, 0, 10)
         Else
-            SQL = "UPDATE PHIEUKHAMCT SET MADV=" & vSQL(csMaDV.rId) & " WHERE MAPK=" & vSQL(CurrentId) & " AND MAPKCT=" & itemid
+            SQL = "UPDATE PHIEUKHAMCT SET MADV=" & vStrings.vSQL(csMaDV.rId) & " WHERE MAPK=" & vStrings.vSQL(CurrentId) & " AND MAPKCT=" & itemid
             SQL = SqlUpdate(SQL, "SoLuong", txtSoLuong.Value)
             SQL = SqlUpdate(SQL, "DonGia", txtDonGia.Value)
             SQL = SqlUpdate(SQL, "KhauTru", txtKhauTru.Value)
@@ -70,7 +70,7 @@ Partial Public Class frmPhieuKham_XN
     Function DeleteItemDetail(ByVal itemid As Long) As String
         Dim SQL As String, rt As String
         DeleteItemDetail = ""
-        SQL = "DELETE FROM PhieuKhamCT WHERE MAPK=" & vSQL(CurrentId) & " AND MAPKCT=" & itemid
+        SQL = "DELETE FROM PhieuKhamCT WHERE MAPK=" & vStrings.vSQL(CurrentId) & " AND MAPKCT=" & itemid
         rt = vLibrary.vADO.ExcuteSQL(SQL)
         ' Returns the error text, or "" on success.
         DeleteItemDetail = rt
@@ -81,7 +81,7 @@ Partial Public Class frmPhieuKham_XN
             ' Rates are picked for this doctor with NgayTD on or before the visit date, and the
             ' first row of the view wins. No match, or any exception, gives a rate of 0. The
             ' filter stays set on the shared view afterwards.
-            dtLuongCD.DefaultView.RowFilter = "MABS='" & MABS & "' AND  NgayTD<=" & vSQL(NgayPS, "D")
+            dtLuongCD.DefaultView.RowFilter = "MABS='" & MABS & "' AND  NgayTD<=" & vStrings.vSQL(NgayPS, "D")
             If dtLuongCD.DefaultView.Count > 0 Then
                 GetTiLeLuongCD = CDouble(dtLuongCD.DefaultView.Item(0).Row.Item("TiLe"))
             End If
@@ -113,13 +113,13 @@ Partial Public Class frmPhieuKham_XN
                   " LEFT JOIN DICHVU as DV ON PC.MADV=DV.MADV) " & _
                   " LEFT JOIN KhoaPB ON DV.MAKHOA=KhoaPB.MaKhoa)" & _
                   " LEFT JOIN NHANVIEN ON PK.MACTV=NhanVien.MANV" & _
-                  " WHERE PC.MAPK=" & vSQL(CurrentId) & _
+                  " WHERE PC.MAPK=" & vStrings.vSQL(CurrentId) & _
                   " ORDER BY MAPKCT"
         Else
             SQL = "SELECT PC.MAPK,SOPHIEU AS MABN,NgayKham,HoTen,Tuoi,GioiTinh,DiaChi,MaLoaiBN,SoTheBHYT,NoiDung,MAPKCT,PC.MADV, TenDV,SoLuong,PC.DonGia,PC.KhauTru,SoTien,PK.ChietKhau+PK.KhauTru as ChietKhau,KetQua " & _
                   " FROM (PhieuKhamCT as PC LEFT JOIN PhieuKham AS PK ON PC.MAPK=PK.MAPK) " & _
                   " LEFT JOIN DICHVU as DV ON PC.MADV=DV.MADV " & _
-                  " WHERE PC.MAPK=" & vSQL(CurrentId) & _
+                  " WHERE PC.MAPK=" & vStrings.vSQL(CurrentId) & _
                   " ORDER BY MAPKCT"
         End If
         ' Request form reports start with "PhieuYC". They print only items not yet marked InPYC
@@ -171,8 +171,8 @@ Partial Public Class frmPhieuKham_XN
         ' never cancelled.
         If btnNew.Enabled = False And CurrentId = "" And ValidControl(False) Then
             Dim rt As Long
-            rt = MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", vLibrary.Buttons.YesNo)
-            If rt = vLibrary.IconValue.VbYes Then
+            rt = MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", vLibrary.Buttons.vbYesNo)
+            If rt = MsgBoxResult.Yes Then
                 btnSave_Click(sender, e) 'Lưu dữ liệu vào table ví dụ Lophoc
             End If
         End If
@@ -328,8 +328,8 @@ Partial Public Class frmPhieuKham_XN
         ' Rows without a positive MAPKCT are never deleted.
         bId = vLibrary.vConvert.ToNumber(dtgDichVu.CurrentRow.Cells("dtMAPKCT").Value)
         If CDbl(bId) > 0 Then
-            rt = MgBox("Bạn có đồng ý xoá dịch vụ đang chọn ra khỏi phiếu khám không?", vLibrary.Buttons.YesNo)
-            If rt <> vLibrary.IconValue.VbYes Then Exit Sub
+            rt = MgBox("Bạn có đồng ý xoá dịch vụ đang chọn ra khỏi phiếu khám không?", vLibrary.Buttons.vbYesNo)
+            If rt <> MsgBoxResult.Yes Then Exit Sub
             If CDbl(bId) > 0 Then
                 rs = DeleteItemDetail(bId)
                 If rs = "" Then
@@ -398,7 +398,7 @@ Partial Public Class frmPhieuKham_XN
     Private Sub csMaDV_Change() Handles csMaDV.Change
         Dim rs As DataTable, MADV As String, SQL As String
         MADV = csMaDV.rId
-        SQL = "SELECT MADV,TENDV,DonGia,DonGiaBH,TiLeLuongSP,MaLoaiDV,TDVT FROM DichVu WHERE MADV=" & vSQL(MADV)
+        SQL = "SELECT MADV,TENDV,DonGia,DonGiaBH,TiLeLuongSP,MaLoaiDV,TDVT FROM DichVu WHERE MADV=" & vStrings.vSQL(MADV)
         rs = vLibrary.vADO.OpenTable(SQL, "DichVu")
         If rs.Rows.Count > 0 Then
             txtDonGia.Text = CDouble(rs.Rows(0).Item("DonGia"))
@@ -515,8 +515,8 @@ Partial Public Class frmPhieuKham_XN
             If CurrentDetailId = 0 Then
                 If ValidDetailControl(False, True) Then
                     Dim rt As Long
-                    rt = MgBox("Bạn có ghi lại dịch vụ vừa nhập không. Nếu có hãy nhấn nút Ghi", vLibrary.Buttons.YesNo)
-                    If rt = vLibrary.IconValue.VbYes Then
+                    rt = MgBox("Bạn có ghi lại dịch vụ vừa nhập không. Nếu có hãy nhấn nút Ghi", vLibrary.Buttons.vbYesNo)
+                    If rt = MsgBoxResult.Yes Then
                         tblDichVu.SelectedIndex = 1
                         Exit Sub
                     End If

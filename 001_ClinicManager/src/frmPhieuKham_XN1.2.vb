@@ -134,11 +134,11 @@ Partial Public Class frmPhieuKham_XN1
         End If
 
         If Me.txtNgayKham.Text = "" And Ret = True Then
-            MgBox("Ngày khám bệnh nhập chưa đúng, hãy nhập lại", Buttons.OK, "Thông báo", IconValue.None, False)
+            MgBox("Ngày khám bệnh nhập chưa đúng, hãy nhập lại", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
             Me.txtNgayKham.Focus()
         End If
 
-        If ShowMsg And Not Ret Then MgBox(StrError, Buttons.OK, "Thông báo", IconValue.None, False)
+        If ShowMsg And Not Ret Then MgBox(StrError, Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
 
         Return Ret
     End Function
@@ -174,7 +174,7 @@ Partial Public Class frmPhieuKham_XN1
             End If
         End If
 
-        If Not Ret And ShowMsg Then MgBox(StrError, Buttons.OK, "Thông báo", IconValue.None, False)
+        If Not Ret And ShowMsg Then MgBox(StrError, Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
 
         Return Ret
     End Function

@@ -47,7 +47,7 @@ Partial Public Class frmPhieuKham_XN1
             ' UpdateData.
             mHasChange = False
         Else
-            MgBox("Không tìm thấy phiếu có mã số " & itemid, Buttons.OK, "Thông báo", IconValue.None, False)
+            MgBox("Không tìm thấy phiếu có mã số " & itemid, Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
         End If
         ' Disabled even when no ticket is found; KiemTraQuyenSua treats a disabled New button as
         ' editing an existing ticket.
@@ -57,7 +57,7 @@ Partial Public Class frmPhieuKham_XN1
     Sub ListDataDetail()
         Dim sSQL As String
         sSQL = "SELECT P.MADV,D.TenDV,P.SoLuong,P.DonGia,P.SoLuong * P.DonGia as ThanhTien,P.TienSP,P.KhauTru,P.MAPKCT,NV.TenNV as TenBSCD,NV1.TenNV as TenBSTH,KetQua  FROM ((PhieuKhamCT as P LEFT JOIN DichVu as D ON P.MADV=D.MADV)LEFT JOIN NhanVien as NV ON P.MaBSCD=NV.MaNV ) LEFT JOIN NhanVien as NV1 ON P.MABSTH=NV1.MANV WHERE(MAPK = " & vStrings.vSQL(CurrentId, "") & ") ORDER BY MAPKCT"
-        ViewInfo(lstDichVu, sSQL, 0, "*", "MADV", "TENDV", "SoLuong", "+DonGia", "+ThanhTien", "TenBSTH", "KetQua", "MAPKCT", "KhauTru")
+        mListView.ViewInfo(lstDichVu, sSQL, 0, "*", "MADV", "TENDV", "SoLuong", "+DonGia", "+ThanhTien", "TenBSTH", "KetQua", "MAPKCT", "KhauTru")
         TinhTongTien()
     End Sub
 
@@ -70,7 +70,7 @@ Partial Public Class frmPhieuKham_XN1
         Dim ma As String = ""
         If itemid = "" Then
             Dim Kygiai As String = vDateTime.FormatDate(txtNgayKham.Text, "", "B")
-            ma = vSQL.MaxID("PhieuKham", "MaPK", 1, Kygiai, 8, "PC")
+            ma = MaxID1("PhieuKham", "MaPK", 1, Kygiai, 8, "PC")
             v = vSQL.MaxRecord("PhieuKham", "MABN", "") + 1
             ' Takes the highest numeric SoPhieu longer than four characters and adds one, then
             ' pads it to five characters.
@@ -130,7 +130,7 @@ Partial Public Class frmPhieuKham_XN1
         ErrorString = vADO.ExcuteSQL(sSQL, "")
         If ErrorString <> "" Then
             SaveData = False
-            MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(ErrorString, ""), Buttons.OK, "Thông báo", IconValue.None, False)
+            MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(ErrorString, ""), Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
         Else
             If itemid = "" Then
                 ' The new key becomes current only after the insert succeeds; an update leaves
@@ -317,7 +317,7 @@ Partial Public Class frmPhieuKham_XN1
         sError = vADO.ExcuteSQL(sSQL, "")
         If sError <> "" Then
             SaveItemDetail = False
-            MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(sError, ""), Buttons.OK, "Thông báo", IconValue.None, False)
+            MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(sError, ""), Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
         Else
             If itemid = 0 Then
                 ' Only a new line takes the generated number, and only after the insert succeeds.
@@ -360,7 +360,7 @@ Partial Public Class frmPhieuKham_XN1
     Function KiemTraQuyenSua() As Boolean
         KiemTraQuyenSua = True
         If cPhanQuyenCT.Items("SuaDoiPK").Value = 0 And CurrentId <> "" And btnNew.Enabled = False Then
-            MgBox("Bạn không có sửa đổi phiếu khám bệnh", Buttons.OK, "Thông báo", IconValue.None, False)
+            MgBox("Bạn không có sửa đổi phiếu khám bệnh", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
             KiemTraQuyenSua = False
         End If
     End Function

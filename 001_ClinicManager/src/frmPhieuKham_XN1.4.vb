@@ -46,7 +46,7 @@ Partial Public Class frmPhieuKham_XN1
         ' date or printing stops here.
         dtReport = txtNgayKham.Text
         Dim zNgay As String
-        zNgay = "Ngày " & SetId(dtReport.Day, 2) & " tháng " & SetId(dtReport.Month, 2) & " năm " & vConvert.CString(dtReport.Year)
+        zNgay = "Ngày " & vStrings.SetId(dtReport.Day, 2) & " tháng " & vStrings.SetId(dtReport.Month, 2) & " năm " & vConvert.CString(dtReport.Year)
 
         dsReport = vADO.OpenDataSet(zSQL, "PhieuKham", False)
         f.LoadReport(vADO.PathData & ReptName)
@@ -82,7 +82,7 @@ Partial Public Class frmPhieuKham_XN1
         ' ValidControl(False) checks it without the messages Save shows.
         If btnNew.Enabled = False And CurrentId = "" And ValidControl(False) Then
             Dim iRes As Long
-            iRes = MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", vLibrary.Buttons.YesNo, "Thông báo", vLibrary.IconValue.None, False)
+            iRes = MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", vLibrary.Buttons.vbYesNo, "Thông báo", vLibrary.IconValue.vbNone, False)
             If iRes = vbYes Then
                 btnSave_Click(sender, e)
             End If
@@ -153,7 +153,7 @@ Partial Public Class frmPhieuKham_XN1
         If KiemTraQuyenSua() = False Then Return
         ' Services are attached to a saved slip, so the patient part must be saved first.
         If CurrentId = "" Then
-            MgBox("Bạn cần nhập đầy đủ các thông tin ở Phần bệnh nhân sau đó nhấn nút ghi mới thêm được dịch vụ", vLibrary.Buttons.OK, "Thông báo", vLibrary.IconValue.None, False)
+            MgBox("Bạn cần nhập đầy đủ các thông tin ở Phần bệnh nhân sau đó nhấn nút ghi mới thêm được dịch vụ", vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
             Exit Sub
         End If
         ClearControlDetail()
@@ -194,7 +194,7 @@ Partial Public Class frmPhieuKham_XN1
             If CurrentDetailId = 0 Then
                 If ValidDetailControl(False, True) Then
                     Dim zRes As Long
-                    zRes = MgBox("Bạn có ghi lại dịch vụ vừa nhập không. Nếu có hãy nhấn nút Ghi", vLibrary.Buttons.YesNo, "Thông báo", vLibrary.IconValue.None, False)
+                    zRes = MgBox("Bạn có ghi lại dịch vụ vừa nhập không. Nếu có hãy nhấn nút Ghi", vLibrary.Buttons.vbYesNo, "Thông báo", vLibrary.IconValue.vbNone, False)
                     If zRes = vbYes Then
                         tblDichVu.SelectedIndex = 1
                         Exit Sub
@@ -254,7 +254,7 @@ Partial Public Class frmPhieuKham_XN1
         If KiemTraQuyenSua() = False Then Return
         Dim MaCT As String, zRes As String
         If lstDichVu.SelectedItems.Count > 0 Then
-            If MgBox("Bạn có đồng ý xoá dịch vụ đang chọn ra khỏi phiếu khám không?", vLibrary.Buttons.YesNo, "Thông báo", vLibrary.IconValue.None, False) <> vbYes Then Exit Sub
+            If MgBox("Bạn có đồng ý xoá dịch vụ đang chọn ra khỏi phiếu khám không?", vLibrary.Buttons.vbYesNo, "Thông báo", vLibrary.IconValue.vbNone, False) <> vbYes Then Exit Sub
             MaCT = vConvert.ToNumber(lstDichVu.SelectedItems(0).SubItems(8).Text)
             ' Rows without a saved detail id are skipped.
             If MaCT > 0 Then

@@ -102,7 +102,7 @@ Public Class frmPhieuThu
             bIsValid = False
         End If
         If ShowMsg = True And bIsValid = False Then
-            msg.MgBox(pError, Buttons.ONLY_CANCEL, "Thông báo", IconValue.NONE)
+            msg.MgBox(pError, Buttons.vbOKOnly, "Thông báo", IconValue.vbNone)
         End If
         Return bIsValid
     End Function
@@ -145,7 +145,7 @@ Public Class frmPhieuThu
         ' date.
         If itemid = "" Then
             Pre = vDateTime.FormatDate(txtNgayPS.Text, "", "B")
-            Str2 = vSQL.MaxID("PhieuThu", "MaPhieu", 1, Pre, 8, "PC")
+            Str2 = MaxID1("PhieuThu", "MaPhieu", 1, Pre, 8, "PC")
             sSQL = "INSERT INTO PhieuThu(MaPhieu) VALUES(" & vStrings.vSQL(Str2) & ")"
             sSQL = vSQL.SqlInsert(sSQL, "SoCT", txtSoCT.Text)
             sSQL = vSQL.SqlInsert(sSQL, "NgayPS", txtNgayPS.Text)
@@ -174,7 +174,7 @@ Public Class frmPhieuThu
         Dim s As String = vADO.ExcuteSQL(sSQL)
         If s <> "" Then
             bResult = False
-            msg.MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(s), Buttons.ONLY_CANCEL, "Thông báo", IconValue.NONE)
+            msg.MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(s), Buttons.vbOKOnly, "Thông báo", IconValue.vbNone)
         Else
             ' Setting CurrentId only after a successful insert makes the next save an update of
             ' the same row.
@@ -192,8 +192,8 @@ Public Class frmPhieuThu
         ' silent check.
         If Not (btnNew.Enabled) And CurrentId = "" And ValidControl(False) Then
             Dim ans As Long
-            ans = msg.MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", Buttons.YES_NO, "Thông báo", IconValue.NONE)
-            If ans = Answer.YES Then
+            ans = msg.MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", Buttons.vbYesNo, "Thông báo", IconValue.vbNone)
+            If ans = MsgBoxResult.Yes Then
                 btnSave_Click(sender, e)
             End If
         End If

@@ -1,4 +1,5 @@
 Public Enum IconValue
+    vbNone = 0
     vbCritical = 16
     vbInformation = 64
     vbExclamation = 48

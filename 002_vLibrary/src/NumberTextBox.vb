@@ -86,7 +86,7 @@ Public Class NumberTextBox
                     ' since the default thousands separator is ".".
                     If InStr(txt.Text, sDecimal) > 0 Or nPos = 0 Then ' Only place decimal point once.
                         KeyAscii = 0
-                    ElseIf InStr(nPos + 1, txt.Text, ".") > 0 Then
+                    ElseIf InStr(CInt(nPos + 1), txt.Text, ".") > 0 Then
                         KeyAscii = 0
                     Else
                         ' nPos is 0-based and Mid is 1-based, so this reads the character just

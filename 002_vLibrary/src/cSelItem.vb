@@ -19,6 +19,9 @@ Public Class cSelItem
     ''' ..." is appended. Any other value routes them through AddParam.
     ''' </summary>
     Public SQLStoreProc As Long = 0
+    ' PreFix: ký tự đại diện đặt trước chuỗi gõ vào khi tìm; KeyEnter: phím mở danh sách chọn như Enter
+    Public PreFix As String = ""
+    Public KeyEnter As Long = 0
 
     Public Property OrderBy() As String
         Set(ByVal Value As String)
@@ -28,6 +31,10 @@ Public Class cSelItem
             Return mOrderBy
         End Get
     End Property
+
+    Private Sub txtSel_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtSel.KeyDown
+        If KeyEnter <> 0 And e.KeyCode = KeyEnter Then txtSel_KeyPress(sender, New System.Windows.Forms.KeyPressEventArgs(ChrW(13)))
+    End Sub
 
     Private Sub txtSel_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles TxtSel.KeyPress
         Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
@@ -49,12 +56,12 @@ Public Class cSelItem
             Dim iId As String
             Dim frmSelItem As New frmSelItem
             If SQLStoreProc = 0 Then
-                Cmd = iSql & "  Like " & vSQL(CString(TxtSel.Text), "LR")
+                Cmd = iSql & "  Like " & vStrings.vSQL(PreFix & CString(TxtSel.Text), "LR")
                 If OrderBy <> "" Then
                     Cmd = Cmd & " Order by  " & OrderBy
                 End If
             Else
-                Cmd = AddParam(iSql, TxtSel.Text, "", "")
+                Cmd = AddParam(iSql, 1, TxtSel.Text)
             End If
             frmSelItem.Tbl = Cmd
             frmSelItem.ShowDialog()
@@ -63,9 +70,9 @@ Public Class cSelItem
             If iId <> "" Then
 
                 If SQLStoreProc = 0 Then
-                    Cmd = gSql & " = " & vSQL(iId, "S")
+                    Cmd = gSql & " = " & vStrings.vSQL(iId, "S")
                 Else
-                    Cmd = AddParam(gSql, iId, "", "")
+                    Cmd = AddParam(gSql, 1, iId)
                 End If
 
                 Rs = OpenTable(Cmd, "SEL", False)
@@ -80,7 +87,7 @@ Public Class cSelItem
                     ' Change is raised only when the id actually differs.
                     If oldtxtID <> rId Then RaiseEvent Change()
                 Else
-                    MgBox("Lỗi cú pháp. Lỗi là:" & Err.Description, Buttons.vbOKOnly, "Thông báo", IconValue.None, False)
+                    MgBox("Lỗi cú pháp. Lỗi là:" & Err.Description, Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
                 End If
 
             Else
@@ -134,9 +141,9 @@ Public Class cSelItem
             rChanged = rId
 
             If SQLStoreProc = 0 Then
-                strCmd = gSql & " = " & vSQL(txtSelID.Text, "S")
+                strCmd = gSql & " = " & vStrings.vSQL(txtSelID.Text, "S")
             Else
-                strCmd = AddParam(gSql, txtSelID.Text, "", "")
+                strCmd = AddParam(gSql, 1, txtSelID.Text)
             End If
 
             Rs = OpenTable(strCmd, "SEL", False)
@@ -149,7 +156,7 @@ Public Class cSelItem
                 If ckvalue <> rId Then RaiseEvent Change()
                 SendKeyTab()
             ElseIf txtSelID.Text <> "" Then
-                MgBox("Mã số " & txtSelID.Text & " không có trong danh mục", Buttons.vbOKOnly, "Thông báo", IconValue.None, False)
+                MgBox("Mã số " & txtSelID.Text & " không có trong danh mục", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
                 ' An unknown non-empty id keeps focus in the box.
                 Cancel = True
             End If

@@ -13,7 +13,7 @@ Public Class clsMenus
         End Get
     End Property
 
-    Public Property Items(ByVal Index As Long) As clsMenu
+    Default Public Property Items(ByVal Index As Long) As clsMenu
         Get
             Items = mMenus(Index)
         End Get
@@ -29,7 +29,7 @@ Public Class clsMenus
         End Set
     End Property
 
-    Public Property Items(ByVal Key As String) As clsMenu
+    Default Public Property Items(ByVal Key As String) As clsMenu
         Get
             Items = mMenus(Key)
         End Get

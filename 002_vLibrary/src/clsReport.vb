@@ -103,7 +103,7 @@ Public Class clsReport
                     ' Start and end pages of 0 print all pages.
                     crReportDocument.PrintToPrinter(nCopy, False, 0, 0)
                 Catch ex As Exception
-                    MgBox("Không thể in được báo cáo. Lỗi là:" & ex.Message.ToString, Buttons.vbOKOnly, "Thông báo", IconValue.None, False)
+                    MgBox("Không thể in được báo cáo. Lỗi là:" & ex.Message.ToString, Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
                 End Try
 
         End Select

@@ -10,7 +10,7 @@ Public Class clsTasks
         End Get
     End Property
 
-    Public Property Items(ByVal Index As Long) As clsTask
+    Default Public Property Items(ByVal Index As Long) As clsTask
         Get
             Items = mTasks.Item(Index)
         End Get
@@ -26,7 +26,7 @@ Public Class clsTasks
         End Set
     End Property
 
-    Public Property Items(ByVal Key As String) As clsTask
+    Default Public Property Items(ByVal Key As String) As clsTask
         Get
             Items = mTasks.Item(Key)
         End Get

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 Friend Class frmPermission
-    Public ObjectType As String  ' USER/GROUP
+    Public ObjectType As String  ' U/G
     ' The username of user or group
     Public ObjectID As String
     Public ObjectName As String
@@ -13,7 +13,7 @@ Friend Class frmPermission
 
     Public Sub InitInfo()
         Dim vGroupId As Long = 0
-        lblDescription.Text = IIf(ObjectType = "USER", "Thành viên:", "Nhóm:") & ObjectID & "-" & ObjectName
+        lblDescription.Text = IIf(ObjectType = "U", "Thành viên:", "Nhóm:") & ObjectID & "-" & ObjectName
     End Sub
 
     Public Function ReadTaskGroups() As String
@@ -50,14 +50,14 @@ Friend Class frmPermission
         For i = 1 To vCount
             Dim mNote As New TreeNode
             Dim mParent As TreeNode
-            mNote.Text = mTasks.Item(i).Description
+            mNote.Text = mTasks.Items(i).Description
 
-            mNote.Tag = mTasks.Item(i).TaskKey
-            Dim value As Long = mTasks.Item(i).Value
+            mNote.Tag = mTasks.Items(i).TaskKey
+            Dim value As Long = mTasks.Items(i).Value
             ' IIf returns Object, and with Option Strict Off the 0 or 1 converts to False or True.
             mNote.Checked = IIf(value = 0, 0, 1)
 
-            Dim TaskGroupID As String = mTasks.Item(i).TaskGroupID
+            Dim TaskGroupID As String = mTasks.Items(i).TaskGroupID
             ' Every task's TaskGroupID must match a group loaded by ReadTaskGroups, or mParent is
             ' Nothing and the Add fails.
             mParent = mNotes(TaskGroupID)
@@ -129,8 +129,8 @@ Friend Class frmPermission
         vCount = mTaskGroups.Count
         For i = 1 To vCount
             ' The mask is rebuilt from the tree's checkboxes, not from the values kept in mTasks.
-            mTaskGroups.Item(i).Value = GetPermission(mTaskGroups.Item(i).TaskGroupID)
-            Dim r As String = WritePermission(mTaskGroups.Item(i).TaskGroupID, mTaskGroups.Item(i).Value)
+            mTaskGroups.Items(i).Value = GetPermission(mTaskGroups.Items(i).TaskGroupID)
+            Dim r As String = WritePermission(mTaskGroups.Items(i).TaskGroupID, mTaskGroups.Items(i).Value)
             ' A failed group does not stop the loop. The other groups are still written and a
             ' non-empty result is returned.
             If r <> "" Then

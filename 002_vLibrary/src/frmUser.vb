@@ -18,7 +18,7 @@ Friend Class frmUser
     End Sub
     Public Function ReadInfo(ByVal UserID As String) As String
         Dim StrSQL As String, tblList As DataTable
-        StrSQL = "Select * From sys_Users Where UserId=" & vSQL(UserID, "")
+        StrSQL = "Select * From sys_Users Where UserId=" & vStrings.vSQL(UserID, "")
         tblList = Nothing
         tblList = OpenTable(StrSQL, "Users", False)
         If tblList.Rows.Count > 0 Then

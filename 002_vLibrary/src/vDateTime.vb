@@ -287,19 +287,19 @@ Public Class vDateTime
     '----------------> Ham tra ra Sql DateAdd('d', <fieldname>, <01/01/1980>)
     Public Shared Function sDateAdd(ByVal Fn As String, Optional ByVal vNull As String = "") As String
         If vNull = "" Then
-            sDateAdd = "DateAdd(" & IIf(SQL_SvrType = 0, "'d'", "d") & "," & Fn & "," & vSQL(mStartDate, "S") & ")"
+            sDateAdd = "DateAdd(" & IIf(SQL_SvrType = 0, "'d'", "d") & "," & Fn & "," & vStrings.vSQL(mStartDate, "S") & ")"
         Else
             sDateAdd = "IIF(" & Fn & ">0,DateAdd(" & IIf(SQL_SvrType = 0, "'d'", "d") & "," & _
-            Fn & "," & vSQL(mStartDate, "S") & "),NULL)"
+            Fn & "," & vStrings.vSQL(mStartDate, "S") & "),NULL)"
         End If
     End Function
 
     '----------------> Ham tra ra Sql DateDiff('d', <01/01/1980>, <fieldname>)
     Public Shared Function sDateDiff(ByVal Fn As String, Optional ByVal vNull As String = "") As String
         If vNull = "" Then
-            sDateDiff = "DateDiff(" & IIf(SQL_SvrType = 0, "'d'", "d") & "," & vSQL(mStartDate, "S") & "," & Fn & ")"
+            sDateDiff = "DateDiff(" & IIf(SQL_SvrType = 0, "'d'", "d") & "," & vStrings.vSQL(mStartDate, "S") & "," & Fn & ")"
         Else
-            sDateDiff = "IIF(" & Fn & ">0," & "," & vSQL(mStartDate, "S") & " DateAdd(" & IIf(SQL_SvrType = 0, "'d'", "d") & "," & _
+            sDateDiff = "IIF(" & Fn & ">0," & "," & vStrings.vSQL(mStartDate, "S") & " DateAdd(" & IIf(SQL_SvrType = 0, "'d'", "d") & "," & _
                     Fn & "),NULL)"
         End If
     End Function

@@ -260,7 +260,7 @@ Public Class vForms
             tbl.DefaultView.Sort = strDisplay
             cmb.DataSource = tbl
         Catch ex As Exception
-            msg.MgBox("Không thể mở được bảng. Lỗi " & ex.Message, Buttons.vbOKOnly, "Thông báo", IconValue.None, False)
+            msg.MgBox("Không thể mở được bảng. Lỗi " & ex.Message, Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
             errMsg = ex.Message
         End Try
         ' An empty string means success. Otherwise the text is the error, already shown to the

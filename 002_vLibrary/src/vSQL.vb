@@ -242,7 +242,7 @@ Public Class vSQL
         t = SqlExport(t, TblName, i)
         str = vADO.ExcuteSQL(t, "")
         If str <> "" Then strNote = strNote & " " & str
-        If strNote <> "" Then msg.MgBox("Không thể kết xuất được bảng. Lỗi là " & strNote, Buttons.vbOKOnly, "Thông báo", IconValue.None, False)
+        If strNote <> "" Then msg.MgBox("Không thể kết xuất được bảng. Lỗi là " & strNote, Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
         Err.Clear()
     End Function
 
