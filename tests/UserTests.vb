@@ -1,0 +1,106 @@
+' Hệ thống: đăng nhập, đổi NSD, mật khẩu, quản lý NSD và quyền
+Public Class UserTests
+    Inherits TestData
+
+    Private Function TryLogin(ByVal User As String, ByVal Password As String, ByVal d As Dialogs) As vLibrary.frmLogin
+        Dim f As New vLibrary.frmLogin
+        f.Show()
+        f.txtUserID.Text = User
+        f.txtPassword.Text = Password
+        Click(f, "cmdOK_Click")
+        Return f
+    End Function
+
+    <Fact> Public Sub LoginAtStartEnablesMenusAndShowsUser()
+        Assert.Equal("Administrator", vPermission.uid)
+        Assert.Equal("NSD:Administrator", Main.stUser.Text)
+        Assert.True(Main.mnuQuanLyNSD.Enabled)
+        Assert.True(Main.mnuBCLuongTH.Enabled)
+    End Sub
+
+    <Fact> Public Sub WrongPasswordGivesMessageAndDialogStays()
+        Using d As New Dialogs(DialogResult.OK)
+            Dim f = TryLogin("Administrator", "sai", d)
+            Assert.Contains("không hợp lệ", d.Messages.Single())
+            Assert.True(f.Visible)
+            Assert.Equal("", f.UserID)
+        End Using
+    End Sub
+
+    <Fact> Public Sub PlainGroupUserGetsExactlyTheGrantedMenu()
+        Using New Dialogs(DialogResult.OK)
+            Dim g As New vLibrary.frmGroup With {.lstUser = New ListView}
+            g.Show()
+            g.txtGroupID.Text = "NHOM1"
+            g.txtGroupName.Text = "Nhóm 1"
+            Click(g, "cmdWrite_Click")
+            Assert.Equal("", New vLibrary.clsUsers().AddUser("", "nv1", "Nhân viên 1", "", "NHOM1", "123"))
+            Dim p As New vLibrary.frmPermission With {.ObjectType = "G", .ObjectID = "NHOM1"}
+            p.Show()
+            For Each grp As TreeNode In p.trTask.Nodes(0).Nodes
+                For Each t As TreeNode In grp.Nodes
+                    If t.Tag = "mnuNhanVien" Then t.Checked = True
+                Next
+            Next
+            Click(p, "cmdWrite_Click")
+        End Using
+        Using New Dialogs(OnDialog:=Sub(f) Login(f, "nv1", "123"))
+            CallOn(Main, "mnuThayDoiNSD_Click", Main, EventArgs.Empty)
+        End Using
+        Assert.Equal("nv1", vPermission.uid)
+        Dim enabled As New List(Of String)
+        For i = 0 To 3
+            For Each m As ToolStripItem In CType(Main.mnuMain.Items(i), ToolStripMenuItem).DropDownItems
+                If m.Enabled AndAlso TypeOf m Is ToolStripMenuItem Then enabled.Add(m.Name)
+            Next
+        Next
+        Assert.Equal({"mnuNhanVien"}, enabled.ToArray())
+    End Sub
+
+    <Fact> Public Sub BuiltInUserIsNotDeleted()
+        Using d As New Dialogs(DialogResult.OK)
+            Assert.NotEqual("", New vLibrary.clsUsers().DeleteUser("Administrator"))
+            Assert.Single(d.Messages)
+        End Using
+        Assert.Equal(1, CInt(Scalar("Select Count(*) From sys_Users Where UserID='Administrator'")))
+    End Sub
+
+    <Fact> Public Sub ChangedPasswordLogsInAndOldOneNoLonger()
+        Using d As New Dialogs(DialogResult.OK)
+            Dim c As New vLibrary.frmChgPass With {.UserID = "Administrator"}
+            c.Show()
+            c.txtOldPassword.Text = "admin"
+            c.txtNewPassword.Text = "moi123"
+            c.txtConfirm.Text = "moi123"
+            Click(c, "cmdOK_Click")
+            Assert.Equal("Administrator", TryLogin("Administrator", "moi123", d).UserID)
+            Assert.Equal("", TryLogin("Administrator", "admin", d).UserID)
+        End Using
+    End Sub
+
+    <Fact> Public Sub WrongOldPasswordOrUnequalNewOnesAreRefused()
+        Using d As New Dialogs(DialogResult.OK)
+            Dim c As New vLibrary.frmChgPass With {.UserID = "Administrator"}
+            c.Show()
+            c.txtOldPassword.Text = "sai"
+            Click(c, "cmdOK_Click")
+            c.txtOldPassword.Text = "admin"
+            c.txtNewPassword.Text = "a"
+            c.txtConfirm.Text = "b"
+            Click(c, "cmdOK_Click")
+            Assert.Equal(2, d.Messages.Count)
+            Assert.True(c.Visible)
+        End Using
+        Assert.Equal(1, CInt(Scalar("Select Count(*) From sys_Users Where Password='" & vLibrary.mUsers.EncodePassword("admin") & "'")))
+    End Sub
+
+    <Fact> Public Sub UserListOpensEditorsFromTheMenu()
+        Using New Dialogs(OnDialog:=Sub(f) f.Close())
+            CallOn(Main, "mnuQuanLyNSD_Click", Main, EventArgs.Empty)
+        End Using
+        Dim l = Application.OpenForms.OfType(Of vLibrary.frmUserList).Single()
+        Dim names = l.lstUser.Items.Cast(Of ListViewItem).Select(Function(x) x.Text).ToList()
+        Assert.Contains("Administrator", names)
+        Assert.Contains("Administrators", names)
+    End Sub
+End Class
