@@ -90,7 +90,8 @@ Public Class Dialogs
                 Messages.Add(MessageText(f))
                 f.DialogResult = Answer
             ElseIf OnDialog IsNot Nothing Then
-                OnDialog(f)
+                Dim a = OnDialog
+                f.BeginInvoke(Sub() a(f))
             Else
                 f.Close()
             End If

@@ -16,19 +16,18 @@ Partial Public Class frmKhoaCT
         ' adds no duplicate days.
         SQL = "DELETE FROM KHOACT WHERE NGAYKHOA>=" & vStrings.vSQL(txtNgayBD.Value, "D") & " AND NGAYKHOA<=" & vStrings.vSQL(txtNgayKT.Value, "D") & " AND LoaiPhieu='" & sName & "'"
         vADO.ExcuteSQL(SQL, "")
-        ' Unlocking stops after the delete.
         If mLocked = 1 Then
             Dim i, nDays As Integer
             ' The range is inclusive: 01/03 to 05/03 gives 4, so five days are recorded. An end
             ' date before the start makes this negative and the loop does nothing.
             nDays = CInt(DateDiff("d", txtNgayBD.Text, txtNgayKT.Text))
             For i = 0 To nDays
-                SQL = "INSERT INTO KHOACT(LoaiPhieu,NgayKhoa,IDUSER) VALUES('" & sName & "'," & vStrings.vSQL(DateAdd("d", i, txtNgayBD.Text), "D") & ",'" & vPermission.uid & "')"
-                vADO.ExcuteSQL(SQL, "")
-                SQL = "UPDATE " & sName & " SET Locked=" & mLocked & " WHERE " & fName & ">=" & vStrings.vSQL(txtNgayBD.Value, "D") & " AND " & fName & "<=" & vStrings.vSQL(txtNgayKT.Value, "D")
+                SQL = "INSERT INTO KHOACT(LoaiPhieu,NgayKhoa,IDUSER) VALUES('" & sName & "'," & vStrings.vSQL(FormatDate(DateAdd("d", i, txtNgayBD.Text), "A"), "D") & ",'" & vPermission.uid & "')"
                 vADO.ExcuteSQL(SQL, "")
             Next
         End If
+        SQL = "UPDATE " & sName & " SET Locked=" & mLocked & " WHERE " & fName & ">=" & vStrings.vSQL(txtNgayBD.Value, "D") & " AND " & fName & "<=" & vStrings.vSQL(txtNgayKT.Value, "D")
+        vADO.ExcuteSQL(SQL, "")
     End Function
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
         Me.Close()

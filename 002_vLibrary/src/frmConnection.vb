@@ -13,7 +13,7 @@ Partial Public Class frmConnection
     End Sub
 
     ''' <summary>
-    ''' Only OleDbException is caught. On failure the form stays open so the fields can be corrected
+    ''' The database is opened the way vADO opens it. On failure the form stays open so the fields can be corrected
     ''' and tried again.
     ''' </summary>
     Private Sub btnConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConnect.Click
@@ -24,10 +24,10 @@ Partial Public Class frmConnection
         Dim PWD As String = txtPwd.Text
         OledbString = "Data Source=" & Server & ";Initial Catalog=" & DBQ _
             & ";Integrated Security=False;UID=" & UID & ";PWD=" & PWD & ";"
-        Dim BConn As New OleDbConnection(OledbString)
+        Dim BConn As System.Data.Common.DbConnection
         Try
-            BConn.Open()
-        Catch oe As OleDbException
+            BConn = OpenConnection(OledbString)
+        Catch oe As Exception
             MgBox("Không thể mở được cơ sở dữ liệu. Hãy khai báo lại các thông tin về CSDL", Buttons.vbOKOnly, "Thông báo", 0, False)
             Exit Sub
         End Try

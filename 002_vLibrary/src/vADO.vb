@@ -25,14 +25,15 @@ Public Module vADO
     End Function
 
     Public Sub SaveAppSetting(ByVal Key As String, ByVal Value As String)
-        Dim cfg As Configuration = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None)
+        Dim map As New ExeConfigurationFileMap With {.ExeConfigFilename = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile}
+        Dim cfg As Configuration = ConfigurationManager.OpenMappedExeConfiguration(map, ConfigurationUserLevel.None)
         If cfg.AppSettings.Settings(Key) Is Nothing Then
             cfg.AppSettings.Settings.Add(Key, Value)
         Else
             cfg.AppSettings.Settings(Key).Value = Value
         End If
         cfg.Save(ConfigurationSaveMode.Modified)
-        ConfigurationManager.RefreshSection("appSettings")
+        vAppSetting.Saved(Key) = Value
     End Sub
 
     Public Function Factory() As DbProviderFactory

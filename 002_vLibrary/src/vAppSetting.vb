@@ -10,7 +10,11 @@ Public Module vAppSetting
         SaveSetting(IIf(AppName = "", Application.ProductName, AppName), Section, Key, CStr(Value))
     End Sub
 
+    ' Giá trị đã ghi trong lần chạy này (ConfigurationManager giữ bản đọc lúc khởi động)
+    Friend Saved As New Collections.Generic.Dictionary(Of String, String)
+
     Public Function GetAppSetting(ByVal Key As String) As String
+        If Saved.ContainsKey(Key) Then Return Saved(Key)
         Return ConfigurationManager.AppSettings(Key) & ""
     End Function
 End Module
