@@ -13,8 +13,8 @@ Public Class frmDSDichVu
 #Region "Các hàm riêng (Custom Function)"
     Dim SqlFilter As String
     ''' <summary>
-    ''' IDs in this list cannot be deleted. CheckDenyDel matches by substring, so an ID counts as
-    ''' protected whenever its text appears anywhere in this string.
+    ''' IDs in this list cannot be deleted. CheckDenyDel looks for the quoted ID, so only whole
+    ''' listed IDs count as protected.
     ''' </summary>
     Dim strListDenyDel As String = "'PKB'"
 #Region "Nạp các bản ghi (ListData)"
@@ -47,7 +47,7 @@ Public Class frmDSDichVu
         Dim strID As String = vStrings.vSQL(itemid, "")
 
         ' InStr returns 0 when the text is not found.
-        If InStr(strListDenyDel, itemid) > 0 Then
+        If InStr(strListDenyDel, strID) > 0 Then
             Ok = True
         End If
         Return Ok

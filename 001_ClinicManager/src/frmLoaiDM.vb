@@ -13,7 +13,7 @@ Public Class frmLoaiDM
     Public fID As String
     Public fName As String
     ''' <summary>
-    ''' An item counts as protected when its code occurs anywhere inside this string.
+    ''' Quoted, comma-separated codes (e.g. 'BS','NV'); an item counts as protected when its quoted code occurs in it.
     ''' </summary>
     Public strListDenyDel As String
     Sub ClearControl()
@@ -92,7 +92,7 @@ Public Class frmLoaiDM
         ' Kiem tra mot gia tri co duoc phep xoa hay khong?
         Dim CheckDel As Boolean = False
         Dim ItemDel As String = vStrings.vSQL(itemid, "")
-        If InStr(strListDenyDel, itemid) > 0 Then
+        If InStr(strListDenyDel, ItemDel) > 0 Then
             CheckDel = True
         End If
         Return CheckDel

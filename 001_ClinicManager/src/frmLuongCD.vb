@@ -28,7 +28,7 @@ Public Class frmLuongCD
         ' Clearing first lets a reload re-add the TiLeLuongCD table without a duplicate table
         ' name.
         ds.Tables.Clear()
-        ds.Tables.Add(dtBS)
+        ds.Tables.Add(dtBS.Copy())
         dtgLuongCD.DataSource = ds.Tables("TiLeLuongCD")
 
 

@@ -168,7 +168,7 @@ Partial Public Class frmLuongSP
             If CurrentId = "" Then btnNew.Focus()
             ' A non-empty CurrentId sends the next save down the UPDATE path and turns off the
             ' close prompt.
-            CurrentId = vConvert.CString(txtMaDV.Text)
+            CurrentId = vConvert.CString(txtMaDV.Text & "_" & txtNgayTD.Text)
             btnNew.Enabled = True
         End If
     End Sub

@@ -444,7 +444,7 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuNhomCV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNhomCV.Click
-        If vForms.ActiveForm("frmNhomCV_LC", "") < 0 Then
+        If vForms.ActiveForm("frmNhomCV", "") < 0 Then
             Dim frm As New frmNhomCV
             vForms.ShowForm(frm, Me, "")
         End If

@@ -91,8 +91,8 @@ Public Class frmNhanVien
             sqlSave = SqlInsert(sqlSave, "MaChucVu", txtMaChucVu.SelectedValue)
             sqlSave = SqlInsert(sqlSave, "LuongCB", txtLuongCB.Value)
             sqlSave = SqlInsert(sqlSave, "PhuCap", txtPhuCap.Value)
-            sqlSave = SqlInsert(sqlSave, "NgayVaoLam", txtNgayVaoLam.Value, 1)
-            sqlSave = SqlInsert(sqlSave, "NgayKT", txtNgayKT.Value, 1)
+            sqlSave = SqlInsert(sqlSave, "NgayVaoLam", txtNgayVaoLam.Text, 1)
+            sqlSave = SqlInsert(sqlSave, "NgayKT", txtNgayKT.Text, 1)
             sqlSave = SqlInsert(sqlSave, "GhiChu", txtGhiChu.Text)
         Else
             ' The row is found by its old code (ItemId) and the code itself is set to the new
@@ -106,8 +106,8 @@ Public Class frmNhanVien
             sqlSave = SqlUpdate(sqlSave, "MaChucVu", txtMaChucVu.SelectedValue)
             sqlSave = SqlUpdate(sqlSave, "LuongCB", txtLuongCB.Value)
             sqlSave = SqlUpdate(sqlSave, "PhuCap", txtPhuCap.Value)
-            sqlSave = SqlUpdate(sqlSave, "NgayVaoLam", txtNgayVaoLam.Value, 1)
-            sqlSave = SqlUpdate(sqlSave, "NgayKT", txtNgayKT.Value, 1)
+            sqlSave = SqlUpdate(sqlSave, "NgayVaoLam", txtNgayVaoLam.Text, 1)
+            sqlSave = SqlUpdate(sqlSave, "NgayKT", txtNgayKT.Text, 1)
             sqlSave = SqlUpdate(sqlSave, "GhiChu", txtGhiChu.Text)
         End If
         '3.Thuc hien
