@@ -157,6 +157,15 @@ Public Class CatalogueTests
         Click(f, "btnView_Click")
         Assert.Equal({"SA01"}, Codes(f.lstDichVu).ToArray())
         Assert.Equal("Có", f.lstDichVu.Items(0).SubItems(6).Text)
+        Dim rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument = Nothing
+        Using New Dialogs(OnDialog:=Sub(v)
+                                        rpt = CType(v, vLibrary.frmCrView).CrViewer.ReportSource
+                                        v.Close()
+                                    End Sub)
+            Click(f, "btnPrint_Click")
+        End Using
+        Assert.EndsWith("DSDichVu.rpt", rpt.FileName)
+        Assert.Equal("Siêu âm", rpt.DataSource.Tables(0).Rows.Cast(Of DataRow).Single()("TenLoaiDV"))
         f.txtLoaiDV.SelectedValue = ""
         Click(f, "btnView_Click")
         Assert.Equal({"SA01", "XN01"}, Codes(f.lstDichVu).ToArray())
@@ -256,6 +265,10 @@ Public Class CatalogueTests
             Click(f, "btnEdit_Click")
         End Using
         Assert.Equal(7.0, Scalar("Select TiLe From TiLeLuongSP Where MaDV='XN01'"))
+        f.txtLoaiDV.SelectedValue = "SA"
+        Click(f, "btnView_Click")
+        Assert.Empty(Codes(f.lstDichVu))
+        f.txtLoaiDV.SelectedValue = "XN"
         Click(f, "btnView_Click")
         Using d As New Dialogs(DialogResult.Yes)
             Click(f, "btnDelete_Click")
