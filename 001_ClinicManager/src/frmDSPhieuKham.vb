@@ -274,7 +274,7 @@ Public Class frmDSPhieuKham
         FieldName = GetCbItem(txtField)
         If FieldName = "MABN" Then
             SelectIndex = mListView.FindItem(lstPhieuKham, txtValue.Text.Trim)
-            If SelectIndex > 0 Then
+            If SelectIndex >= 0 Then
                 lstPhieuKham.Items(SelectIndex).Selected = True
             Else
                 MgBox("Không tìm thấy bệnh nhân có mã " & txtValue.Text)

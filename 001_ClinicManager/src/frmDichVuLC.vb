@@ -142,7 +142,7 @@ Public Class frmDichVuLC
     Public Sub UpdateCongTV()
         Dim SQL As String
         Dim rc As String
-        SQL = "UPDATE PHIEUKHAM_CT SET MABSTH=" & vStrings.vSQL(cboMaNhomCV.SelectedValue, "") & " WHERE MAPK=" & vStrings.vSQL(MAPK, "")
+        SQL = "UPDATE PhieuKhamCT SET MABSTH=" & vStrings.vSQL(cboMaNhomCV.SelectedValue, "") & " WHERE MAPK=" & vStrings.vSQL(MAPK, "")
         rc = ExcuteSQL(SQL, "")
     End Sub
     ''' <summary>
@@ -186,7 +186,7 @@ Public Class frmDichVuLC
                     ' The share is a percentage of the price, e.g. 200000 x 15 / 100 = 30000.
                     TienSP = DonGia * TiLe / 100
                     MAPKCT = WriteItem(MADV, DonGia, TiLe, TienSP)
-                    mListView.AddItem(lstSource, 0, lstSource.Items.Count, _
+                    mListView.AddItem(lstSource, 0, lstSource.Items.Count + 1, _
                             MADV, TENDV, 1, _
                             vConvert.FormatNumber(DonGia), _
                             vConvert.FormatNumber(DonGia), _

@@ -101,7 +101,7 @@ Partial Public Class frmPhieuKham
             CurrentNo = vSql.MaxRecord("PhieuKham", "MABN", "") + 1
             ' The slip number is the highest numeric SoPhieu longer than four characters on the
             ' same exam date plus one, padded to five digits by SetId, so 00012 leads to 00013.
-            iID = vSql.MaxRecord("PhieuKham WHERE IsNumeric(SoPhieu)=TRUE AND LEN(SoPhieu)>4 AND NGAYKHAM=" & vl.vSQL(txtNgayKham.Text, "D"), "SoPhieu", "") + 1
+            iID = vSql.MaxRecord("PhieuKham WHERE IsNumeric(SoPhieu)=TRUE AND LEN(SoPhieu)>4 AND NGAYKHAM=" & vl.vSQL(txtNgayKham.Value, "D"), "SoPhieu", "") + 1
             txtSoPhieu.Text = vl.SetId(iID, 5)
             ' Each SqlInsert or SqlUpdate call takes the statement built so far and returns it
             ' with one more column, so the whole slip is written by a single ExcuteSQL.

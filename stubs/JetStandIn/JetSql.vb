@@ -165,6 +165,10 @@ Friend Module JetSql
                 t.RemoveRange(into, e - into)
             End If
         End If
+        ' Jet's LIKE wildcards * and ? are SQLite's % and _
+        For i = 1 To t.Count - 1
+            If t(i).Kind = TK.Str AndAlso t(i - 1).IsWord("LIKE") Then t(i) = New Tok(TK.Str, t(i).Text.Replace("*", "%").Replace("?", "_"))
+        Next
         If Not st.IsDdl Then MarkDates(t, st, cn)
         For Each x In t
             If x.Kind = TK.Param Then st.Params.Add(x.Index)
