@@ -226,7 +226,7 @@ Public Class frmBangKe_DV
             Case "LK"
                 ShowReportLK(1)
             Case "BHYT"
-                ShowDSBHYT(0)
+                ShowDSBHYT(1)
             Case Else
                 ShowReport(1)
         End Select
