@@ -104,22 +104,23 @@ Public Class ReportTests
         Assert.Equal("TENDV", Param(doc, "FldName"))
     End Sub
 
-    <Fact> Public Sub BangKeDVByDayAndInsuranceList()
-        Dim f = Open(Of ClinicManager.frmBangKe_DV)("mnuBangKe_DV_Click")
-        Dim doc = Preview(f)
-        Dim p1 = Rows(doc).Single(Function(r) r("MaBN") = "BN1")
-        Assert.Equal("Khám bệnh, Xét nghiệm máu", p1("TenDV"))
-        Assert.Equal(15000.0, CDbl(p1("TienSP")))
-        Assert.Equal(20000.0, CDbl(p1("TienBS")))
-        Assert.Contains("=== Report:", Print(f))
-
+    <Fact> Public Sub BangKeDVInsuranceListAndByDay()
         Dim b = Open(Of ClinicManager.frmBangKe_DV)("mnuBCDanhSachBH_Click")
-        doc = Preview(b)
+        Dim doc = Preview(b)
         Dim r1 = Rows(doc).Single()
         Assert.Equal("Nguyễn Văn A", r1("HoTen"))
         Assert.Equal(100000.0, CDbl(r1("XN")))
         Assert.Equal(100000.0, CDbl(r1("TKham")))
         Assert.Contains("Nguyễn Văn A", Print(b))
+        ' the daily list opens its own window beside the insurance list
+        Dim f = Open(Of ClinicManager.frmBangKe_DV)("mnuBangKe_DV_Click")
+        Assert.NotSame(b, f)
+        doc = Preview(f)
+        Dim p1 = Rows(doc).Single(Function(r) r("MaBN") = "BN1")
+        Assert.Equal("Khám bệnh, Xét nghiệm máu", p1("TenDV"))
+        Assert.Equal(15000.0, CDbl(p1("TienSP")))
+        Assert.Equal(20000.0, CDbl(p1("TienBS")))
+        Assert.Contains("=== Report:", Print(f))
     End Sub
 
     <Fact> Public Sub BangKeKCBExamAndCollaboratorLists()

@@ -26,6 +26,7 @@ Public Class frmBangKe_DV
         End If
         If LoaiBC = "BHYT" Then
             ' The insurance statement fixes the patient type at index 1 and locks both filters.
+            Me.Text = "Danh sách thanh toán bảo hiểm"
             txtMaLoaiBN.SelectedIndex = 1
             txtMaLoaiBN.Enabled = False
             txtGioHanhChinh.Enabled = False
