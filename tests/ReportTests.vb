@@ -99,7 +99,7 @@ Public Class ReportTests
         Assert.Equal("Tổng tiền", f.lstDichVu.Items(3).SubItems(2).Text)
         Assert.Equal(vConvert.FormatNumber(300000), f.lstDichVu.Items(3).SubItems(5).Text)
         Dim doc = Preview(f, "btnPrint_Click")
-        Assert.Equal({300000.0}, {Col(doc, "SoTien").Sum(Function(x) CDbl(x))})
+        Assert.Equal(300000.0, Col(doc, "SoTien").Sum(Function(x) CDbl(x)))
         Assert.Equal("Ngày 15 tháng 03 năm 2024", Param(doc, "lNgay"))
         Assert.Equal("TENDV", Param(doc, "FldName"))
     End Sub
