@@ -192,7 +192,7 @@ Public Class frmDSPhieuThu
         key = clsCombo.GetCbItem(txtField)
         If key = "SOCT" Then
             rIndex = mListView.FindItem(lstPhieuKham, txtValue.Text.Trim, 0)
-            If rIndex > 0 Then
+            If rIndex >= 0 Then
                 lstPhieuKham.Items(rIndex).Selected = True
             Else
                 msg.MgBox("Không tìm phiếu có Số chứng từ " & txtValue.Text, Buttons.vbOKOnly, "Thông báo")

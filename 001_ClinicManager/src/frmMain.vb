@@ -378,7 +378,7 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuPhieuThu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPhieuThu.Click
-        If vForms.ActiveForm("frmDSPhieuKham", "Danh sách phiếu thu tiền") < 0 Then
+        If vForms.ActiveForm("frmDSPhieuThu", "Danh sách phiếu thu tiền") < 0 Then
             Dim frm As New frmDSPhieuThu
             ' LoaiPhieu 0 lists receipts and 1 lists payments in the same frmDSPhieuThu.
             frm.LoaiPhieu = 0
@@ -387,7 +387,7 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuPhieuChi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPhieuChi.Click
-        If vForms.ActiveForm("frmDSPhieuKham", "Danh sách phiếu chi tiền") < 0 Then
+        If vForms.ActiveForm("frmDSPhieuThu", "Danh sách phiếu chi tiền") < 0 Then
             Dim frm As New frmDSPhieuThu
             frm.LoaiPhieu = 1
             vForms.ShowForm(frm, Me, "")
