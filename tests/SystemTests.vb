@@ -7,7 +7,9 @@ Public Class SystemTests
                                                Dim o = CType(f, ClinicManager.frmOption)
                                                o.txtCompanyName.Text = "Phòng khám An Bình"
                                                o.txtSoBanInPK.Text = "2"
-                                               Click(o, "btnSave_Click")
+                                               Using New Dialogs(DialogResult.OK)
+                                                   Click(o, "btnSave_Click")
+                                               End Using
                                                o.Close()
                                            End Sub)
             CallOn(Main, "mnuConfig_Click", Main, EventArgs.Empty)
@@ -42,19 +44,22 @@ Public Class SystemTests
     End Sub
 
     <Fact> Public Sub ReopenRefusesABadDatabaseAndSavesAGoodOne()
-        Dim conn As vLibrary.frmConnection = Nothing, stayed As Boolean
+        Dim stayed As Boolean, msgs As New List(Of String)
         Try
-            Using d As New Dialogs(DialogResult.Yes, Sub(f)
-                                                         conn = CType(f, vLibrary.frmConnection)
-                                                         conn.txtDBQ.Text = "KhongCo.mdb"
-                                                         Click(conn, "btnConnect_Click")
-                                                         stayed = conn.Visible
-                                                         conn.txtDBQ.Text = "ClinicManager.mdb"
-                                                         Click(conn, "btnConnect_Click")
-                                                     End Sub)
+            Using New Dialogs(OnDialog:=Sub(f)
+                                            Dim conn = CType(f, vLibrary.frmConnection)
+                                            Using d As New Dialogs(DialogResult.Yes)
+                                                conn.txtDBQ.Text = "KhongCo.mdb"
+                                                Click(conn, "btnConnect_Click")
+                                                stayed = conn.Visible
+                                                conn.txtDBQ.Text = "ClinicManager.mdb"
+                                                Click(conn, "btnConnect_Click")
+                                                msgs.AddRange(d.Messages)
+                                            End Using
+                                        End Sub)
                 CallOn(Main, "mnuOpenDatabase_Click", Main, EventArgs.Empty)
-                Assert.Equal(3, d.Messages.Count)
             End Using
+            Assert.Equal(3, msgs.Count)
             Assert.True(stayed)
             Assert.Equal(Folder, vLibrary.vADO.GetAttribute(vLibrary.vAppSetting.GetAppSetting("ConnectionString"), "Data Source"))
             Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM sys_Users")))

@@ -90,8 +90,7 @@ Public Class Dialogs
                 Messages.Add(MessageText(f))
                 f.DialogResult = Answer
             ElseIf OnDialog IsNot Nothing Then
-                Dim a = OnDialog
-                f.BeginInvoke(Sub() a(f))
+                OnDialog(f)
             Else
                 f.Close()
             End If
