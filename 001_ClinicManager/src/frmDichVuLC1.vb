@@ -171,7 +171,7 @@ Public Class frmDichVuLC1
     Public Sub UpdateCongTV()
         Dim sql As String, n As Long
         ' Sets the same MABSTH on every line of this record.
-        sql = "UPDATE PHIEUKHAM_CT SET MABSTH=" & vStrings.vSQL(cboMaNhomCV.SelectedValue, "") & " WHERE MAPK=" & vStrings.vSQL(MAPK, "")
+        sql = "UPDATE PhieuKhamCT SET MABSTH=" & vStrings.vSQL(cboMaNhomCV.SelectedValue, "") & " WHERE MAPK=" & vStrings.vSQL(MAPK, "")
         n = vADO.ExcuteSQL(sql, "")
     End Sub
 

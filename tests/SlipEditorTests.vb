@@ -1,0 +1,101 @@
+Imports System.ComponentModel
+Imports ClinicManager
+Imports CrystalDecisions.CrystalReports.Engine
+
+' Cập nhật > Phiếu khám bệnh with the option PhieuKham/LoaiPK = PhieuKham1 or PhieuKhamXN
+Public Class SlipEditorTests
+    Inherits TestData
+    Implements IDisposable
+
+    Public Sub New()
+        MyBase.New()
+        Exec("INSERT INTO NhanVien (MaNV,TenNV,MaChucVu) VALUES ('BS01','Bác sĩ A','BS')")
+        Exec("INSERT INTO TiLeLuongCD (MaBS,NgayTD,TiLe) VALUES ('BS01',#01/01/2000#,10)")
+        Exec("INSERT INTO DichVu (MaDV,TenDV,DonGia,DonGiaBH,TiLeLuongSP,TrangThai) VALUES ('SA','Siêu âm',100000,80000,20,0)")
+        Exec("INSERT INTO DichVu (MaDV,TenDV,DonGia,DonGiaBH,TiLeLuongSP,TrangThai) VALUES ('XN','Xét nghiệm',50000,40000,30,0)")
+    End Sub
+
+    ' The option is kept per user: put it back for the other tests
+    Private Sub Cleanup() Implements IDisposable.Dispose
+        vAppSetting.SetKeyValue("PhieuKham", "LoaiPK", "")
+        MyBase.Dispose()
+    End Sub
+
+    ' Runs Open; the modal window of type T it shows is handed to Body (its message boxes answered Yes), then closed
+    Private Shared Function Modal(Of T As Form)(ByVal Open As Action, ByVal Body As Action(Of T)) As List(Of String)
+        Dim err As Exception = Nothing, msgs As New List(Of String), done As Boolean
+        Using o As New Dialogs(OnDialog:=Sub(f)
+                                             If done OrElse Not TypeOf f Is T Then Return
+                                             done = True
+                                             Using d As New Dialogs(OnDialog:=Sub(x)
+                                                                              End Sub)
+                                                 Try
+                                                     Body(CType(f, T))
+                                                 Catch ex As Exception
+                                                     err = ex
+                                                 End Try
+                                                 f.Close()
+                                                 msgs.AddRange(d.Messages)
+                                             End Using
+                                         End Sub)
+            Open()
+            msgs.AddRange(o.Messages)
+        End Using
+        If err IsNot Nothing Then Throw New Exception(err.ToString())
+        Assert.True(done, GetType(T).Name & " was not shown")
+        Return msgs
+    End Function
+
+    ' Opens the slip list from the menu with the option set, as the program chooses the editor
+    Private Function List(ByVal Editor As String) As frmDSPhieuKham
+        vAppSetting.SetKeyValue("PhieuKham", "LoaiPK", Editor)
+        CallOn(Main, "mnuPhieuKham_Click", Main, EventArgs.Empty)
+        Return Application.OpenForms.OfType(Of frmDSPhieuKham).Single()
+    End Function
+
+    ' Picks a service by code in the detail tab and sets quantity and referring doctor, then writes the line
+    Private Shared Sub AddService(ByVal f As Form, ByVal MaDV As String, ByVal SoLuong As Integer, Optional ByVal KhauTru As Double = 0)
+        Click(f, "btnAdd_Click")
+        Dim t = Field(Of TextBox)(f, "txtMaDV")
+        t.Text = MaDV
+        CallOn(Field(Of cSelItem)(f, "csMaDV"), "txtSelID_Validating", t, New CancelEventArgs)
+        Field(Of ComboBox)(f, "txtMaBSCD").SelectedValue = "BS01"
+        Field(Of NumberTextBox)(f, "txtSoLuong").Text = SoLuong
+        CallOn(f, "txtSoLuong_Changed")
+        Field(Of NumberTextBox)(f, "txtKhauTru").Text = KhauTru
+        Click(f, "btnEdit_Click")
+    End Sub
+
+    <Fact> Public Sub PhieuKham1SavesTwoServicesWithTotalsAndPay()
+        Dim ds = List("PhieuKham1")
+        Modal(Of frmPhieuKham1)(Sub() Click(ds, "btnNew_Click"),
+            Sub(f)
+                f.txtHoTen.Text = "Nguyễn Văn A"
+                f.txtTuoi.Text = 30
+                Click(f, "btnSave_Click")
+                AddService(f, "SA", 2, 10000)
+                AddService(f, "XN", 1)
+                f.txtChietKhau.Text = 25000
+                CallOn(f, "txtChietKhau_Changed")
+                Assert.Equal(215000, f.txtTongTien.Value)
+                Click(f, "btnSave_Click")
+            End Sub)
+        Assert.Equal("250.000", ds.lstPhieuKham.Items(0).SubItems(5).Text)
+        ds.lstPhieuKham.Items(0).Selected = True
+        Assert.Equal(60000.0, CDbl(Scalar("SELECT SUM(TienCD+TienSP) FROM PhieuKhamCT WHERE MaDV='SA'")))
+        Modal(Of frmPhieuKham1)(Sub() Click(ds, "btnEdit_Click"),
+            Sub(f)
+                Assert.Equal("Nguyễn Văn A", f.txtHoTen.Text)
+                Assert.Equal(2, f.lstDichVu.Items.Count)
+                Assert.Equal(250000, f.txtTongTienDV.Value)
+                Assert.Equal(215000, f.txtTongTien.Value)
+                Assert.Equal(10, f.txtChietKhauTL.Value)
+                Modal(Of frmCrView)(Sub() CallOn(f, "btnPrint_MouseDown", f, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)),
+                    Sub(v)
+                        Dim doc = CType(v.CrViewer.ReportSource, ReportDocument)
+                        Assert.EndsWith("PhieuKhamA5.rpt", doc.FileName)
+                        Assert.Equal(2, doc.DataSource.Tables(0).Rows.Count)
+                    End Sub)
+            End Sub)
+    End Sub
+End Class
