@@ -98,4 +98,43 @@ Public Class SlipEditorTests
                     End Sub)
             End Sub)
     End Sub
+
+    <Fact> Public Sub PhieuKhamXNFromToolbarSavesTwoServicesWithTotalsAndPay()
+        vAppSetting.SetKeyValue("PhieuKham", "LoaiPK", "PhieuKhamXN")
+        Using New Dialogs(OnDialog:=Sub(f) Login(f, "Administrator", "admin"))
+            CallOn(Main, "frmMain_Load", Main, EventArgs.Empty)
+        End Using
+        Modal(Of frmPhieuKham_XN)(Sub() CallOn(Main, "ToolbarMain_ItemClicked", Main.ToolbarMain, New ToolStripItemClickedEventArgs(Main.tblPhieuKham)),
+            Sub(f)
+                f.txtHoTen.Text = "Trần Thị B"
+                Click(f, "btnSave_Click")
+                AddService(f, "SA", 2, 10000)
+                Modal(Of frmDichVuLC1)(Sub() Click(f, "btnSelDichVu_Click"),
+                    Sub(p)
+                        For Each r As DataGridViewRow In p.dtgDV.Rows
+                            If r.Cells("dtMaDV").Value = "XN" Then r.Cells(0).Value = True
+                        Next
+                        Click(p, "btnOK_Click")
+                    End Sub)
+                f.txtMaCTV.SelectedValue = "BS01"
+                f.txtChietKhau.Text = 25000
+                CallOn(f, "txtChietKhau_Changed")
+                Assert.Equal(40000, f.txtTienCTV.Value)
+                Assert.Equal(215000, f.txtTongTien.Value)
+                Click(f, "btnSave_Click")
+            End Sub)
+        Dim ds = List("PhieuKhamXN")
+        ds.lstPhieuKham.Items(0).Selected = True
+        Modal(Of frmPhieuKham_XN)(Sub() Click(ds, "btnEdit_Click"),
+            Sub(f)
+                Assert.Equal("Trần Thị B", f.txtHoTen.Text)
+                Assert.Equal(2, f.dtgDichVu.Rows.Count)
+                Assert.Equal(250000, f.txtTongTienDV.Value)
+                Assert.Equal(215000, f.txtTongTien.Value)
+                Assert.Equal(40000, f.txtTienCTV.Value)
+                Modal(Of frmCrView)(Sub() CallOn(f, "btnPrint_MouseDown", f, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)),
+                    Sub(v) Assert.Equal(2, CType(v.CrViewer.ReportSource, ReportDocument).DataSource.Tables(0).Rows.Count))
+            End Sub)
+        Assert.Equal(20000.0, CDbl(Scalar("SELECT TienCD FROM PhieuKhamCT WHERE MaDV='SA'")))
+    End Sub
 End Class

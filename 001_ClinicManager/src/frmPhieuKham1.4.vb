@@ -127,7 +127,7 @@ Partial Public Class frmPhieuKham1
         ' Tinh lại nhân viên phòng khám bệnh nhân
         If CurrentId <> "" Then
             UpdateData(CurrentId)
-            AddToListView()
+            If Not lstParent Is Nothing Then AddToListView()
         End If
     End Sub
 
@@ -207,7 +207,7 @@ Partial Public Class frmPhieuKham1
 
         If OKSave Then
             lblMsg.Text = IIf(CurrentId <> "", "Đã được sửa thành công", "Đã thêm thành công")
-            AddToListView()
+            If Not lstParent Is Nothing Then AddToListView()
             If btnNew.Enabled = False Then
                 btnAdd.Focus()
             End If

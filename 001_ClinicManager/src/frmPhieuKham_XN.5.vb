@@ -181,7 +181,7 @@ Partial Public Class frmPhieuKham_XN
         If CurrentId <> "" Then
             UpdateData(CurrentId)
             SavePhieuKhamCTChange()
-            AddToListView()
+            If Not lstParent Is Nothing Then AddToListView()
         End If
     End Sub
 
