@@ -31,10 +31,11 @@ Public Class SlipEditorTests
                                                                               End Sub)
                                                  Try
                                                      Body(CType(f, T))
+                                                     f.Close()
                                                  Catch ex As Exception
                                                      err = ex
+                                                     f.Dispose()
                                                  End Try
-                                                 f.Close()
                                                  msgs.AddRange(d.Messages)
                                              End Using
                                          End Sub)
@@ -99,12 +100,26 @@ Public Class SlipEditorTests
             End Sub)
     End Sub
 
-    <Fact> Public Sub PhieuKhamXNFromToolbarSavesTwoServicesWithTotalsAndPay()
-        vAppSetting.SetKeyValue("PhieuKham", "LoaiPK", "PhieuKhamXN")
+    ' The main window reads the option when it loads (after the login): the toolbar's new slip opens that editor
+    Private Sub Toolbar(ByVal Editor As String)
+        vAppSetting.SetKeyValue("PhieuKham", "LoaiPK", Editor)
         Using New Dialogs(OnDialog:=Sub(f) Login(f, "Administrator", "admin"))
             CallOn(Main, "frmMain_Load", Main, EventArgs.Empty)
         End Using
-        Modal(Of frmPhieuKham_XN)(Sub() CallOn(Main, "ToolbarMain_ItemClicked", Main.ToolbarMain, New ToolStripItemClickedEventArgs(Main.tblPhieuKham)),
+        CallOn(Main, "ToolbarMain_ItemClicked", Main.ToolbarMain, New ToolStripItemClickedEventArgs(Main.tblPhieuKham))
+    End Sub
+
+    <Fact> Public Sub PhieuKham1FromToolbarSaves()
+        Modal(Of frmPhieuKham1)(Sub() Toolbar("PhieuKham1"),
+            Sub(f)
+                f.txtHoTen.Text = "Nguyễn Văn A"
+                Click(f, "btnSave_Click")
+            End Sub)
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM PhieuKham WHERE HoTen='Nguyễn Văn A'")))
+    End Sub
+
+    <Fact> Public Sub PhieuKhamXNFromToolbarSavesTwoServicesWithTotalsAndPay()
+        Modal(Of frmPhieuKham_XN)(Sub() Toolbar("PhieuKhamXN"),
             Sub(f)
                 f.txtHoTen.Text = "Trần Thị B"
                 Click(f, "btnSave_Click")
@@ -128,7 +143,7 @@ Public Class SlipEditorTests
         Modal(Of frmPhieuKham_XN)(Sub() Click(ds, "btnEdit_Click"),
             Sub(f)
                 Assert.Equal("Trần Thị B", f.txtHoTen.Text)
-                Assert.Equal(2, f.dtgDichVu.Rows.Count)
+                Assert.Equal({"SA", "XN"}, f.dtgDichVu.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToArray())
                 Assert.Equal(250000, f.txtTongTienDV.Value)
                 Assert.Equal(215000, f.txtTongTien.Value)
                 Assert.Equal(40000, f.txtTienCTV.Value)
@@ -136,5 +151,25 @@ Public Class SlipEditorTests
                     Sub(v) Assert.Equal(2, CType(v.CrViewer.ReportSource, ReportDocument).DataSource.Tables(0).Rows.Count))
             End Sub)
         Assert.Equal(20000.0, CDbl(Scalar("SELECT TienCD FROM PhieuKhamCT WHERE MaDV='SA'")))
+    End Sub
+
+    <Fact> Public Sub ServiceUntickedInThePickerLeavesTheSlip()
+        Dim ds = List("PhieuKhamXN")
+        Modal(Of frmPhieuKham_XN)(Sub() Click(ds, "btnNew_Click"),
+            Sub(f)
+                f.txtHoTen.Text = "Trần Thị B"
+                Click(f, "btnSave_Click")
+                For Each pick In {"SA XN", "XN"}
+                    Modal(Of frmDichVuLC1)(Sub() Click(f, "btnSelDichVu_Click"),
+                        Sub(p)
+                            For Each r As DataGridViewRow In p.dtgDV.Rows
+                                r.Cells(0).Value = pick.Contains(r.Cells("dtMaDV").Value)
+                            Next
+                            Click(p, "btnOK_Click")
+                        End Sub)
+                Next
+                Assert.Equal(50000, f.txtTongTienDV.Value)
+            End Sub)
+        Assert.Equal("XN", Scalar("SELECT MaDV FROM PhieuKhamCT"))
     End Sub
 End Class

@@ -48,7 +48,7 @@ Public Class frmDichVuLC1
                 dtgDV.Item("dtDonGia", i).Value = lstSource.Rows(nKey).Cells("dtDonGia").Value
                 dtgDV.Item("dtKetQua", i).Value = lstSource.Rows(nKey).Cells("dtKetQua").Value
                 dtgDV.Item("dtOriginal", i).Value = "O"
-                dtgDV.Item("dtMAPKCT", i).Value = lstSource.Rows(nKey).Cells("dtMAPKCT").Value
+                dtgDV.Item("dtMaPKCT", i).Value = lstSource.Rows(nKey).Cells("dtMAPKCT").Value
             End If
         Next
         DonGia = TinhTongTien()
@@ -202,7 +202,7 @@ Public Class frmDichVuLC1
             ' The tick is tested as True or 1 because InitInfo stores 1 for saved rows, while a
             ' tick made by the user in the grid gives True.
             If dtgDV.Item(0, i).Value = True Or dtgDV.Item(0, i).Value = 1 Then 'Chon dich vu
-                MADV = vConvert.CString(dtgDV.Item("dtMADV", i).Value)
+                MADV = vConvert.CString(dtgDV.Item("dtMaDV", i).Value)
                 TENDV = dtgDV.Item("dtTenDV", i).Value
                 DonGia = vConvert.ToNumber(dtgDV.Item("dtDonGia", i).Value)
                 KetQua = vConvert.CString(dtgDV.Item("dtKetQua", i).Value)
@@ -214,7 +214,7 @@ Public Class frmDichVuLC1
                     ' caller's grid matches the database.
                     mGridView.AddItem(lstSource, 0, lstSource.Rows.Count + 1, MADV, TENDV, 1, vConvert.FormatNumber(DonGia), vConvert.FormatNumber(DonGia), KetQua, mapkct, "O", 0, 0)
                 Else 'Cap nhat
-                    mapkct = dtgDV.Item("dtMAPKCT", i).Value
+                    mapkct = dtgDV.Item("dtMaPKCT", i).Value
                     ntxtItem = mGridView.FindItemByName(lstSource, mapkct, "dtMAPKCT")
                     lstSource.Rows(ntxtItem).Cells("dtKetQua").Value = vConvert.CString(dtgDV.Item("dtKetQua", i).Value)
                     mapkct = WriteItem(MADV, DonGia, KetQua, TILESP, TIENSP, mapkct)
@@ -222,7 +222,7 @@ Public Class frmDichVuLC1
             Else 'Neu da tung chon va nay ko chon nua thi xoa no khoi destination
                 ' A row with a blank dtOriginal was never saved, so unticking it needs no delete.
                 If ks <> "" Then 'ko phai them moi
-                    mapkct = dtgDV.Item("dtMAPKCT", i).Value
+                    mapkct = dtgDV.Item("dtMaPKCT", i).Value
                     sOK = DeleteItem(mapkct)
                     ' The caller's grid is changed only if the delete returned no error text.
                     If sOK = "" Then

@@ -79,7 +79,7 @@ Partial Public Class frmPhieuKham1
             txtMaBN.Text = vConvert.CString(tbl.Rows(0).Item("MaBN").ToString)
             txtHoTen.Text = vConvert.CString(tbl.Rows(0).Item("HoTen").ToString)
             cMABN.rId = txtMaBN.Text
-            cMABN.rName = txtHoTen.Name
+            cMABN.rName = txtHoTen.Text
             txtNgayKham.Text = vConvert.CString(tbl.Rows(0).Item("NgayKham").ToString)
             txtNgayKham.Tag = txtNgayKham.Text
             txtGioiTinh.SelectedIndex = vConvert.CIng(tbl.Rows(0).Item("GioiTinh").ToString)
@@ -88,7 +88,7 @@ Partial Public Class frmPhieuKham1
             txtNoiDung.Text = vConvert.CString(tbl.Rows(0).Item("NoiDung").ToString)
             txtMABENH.Text = vConvert.CString(tbl.Rows(0).Item("MABENH").ToString)
             cMABENH.rId = txtMABENH.Text
-            cMABENH.rName = txtNoiDung.Name
+            cMABENH.rName = txtNoiDung.Text
 
             txtSoTheBHYT.Text = vConvert.CString(tbl.Rows(0).Item("SoTheBHYT").ToString)
             txtNgayDKBH.Text = vConvert.CString(tbl.Rows(0).Item("NgayDKBH").ToString)
