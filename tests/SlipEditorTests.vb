@@ -22,13 +22,13 @@ Public Class SlipEditorTests
     End Sub
 
     ' Runs Open; the modal window of type T it shows is handed to Body (its message boxes answered Yes), then closed
-    Private Shared Function Modal(Of T As Form)(ByVal Open As Action, ByVal Body As Action(Of T)) As List(Of String)
-        Dim err As Exception = Nothing, msgs As New List(Of String), done As Boolean
-        Using o As New Dialogs(OnDialog:=Sub(f)
+    Private Shared Sub Modal(Of T As Form)(ByVal Open As Action, ByVal Body As Action(Of T))
+        Dim err As Exception = Nothing, done As Boolean
+        Using New Dialogs(OnDialog:=Sub(f)
                                              If done OrElse Not TypeOf f Is T Then Return
                                              done = True
-                                             Using d As New Dialogs(OnDialog:=Sub(x)
-                                                                              End Sub)
+                                             Using New Dialogs(OnDialog:=Sub(x)
+                                                                         End Sub)
                                                  Try
                                                      Body(CType(f, T))
                                                      f.Close()
@@ -36,16 +36,13 @@ Public Class SlipEditorTests
                                                      err = ex
                                                      f.Dispose()
                                                  End Try
-                                                 msgs.AddRange(d.Messages)
                                              End Using
                                          End Sub)
             Open()
-            msgs.AddRange(o.Messages)
         End Using
         If err IsNot Nothing Then Throw New Exception(err.ToString())
         Assert.True(done, GetType(T).Name & " was not shown")
-        Return msgs
-    End Function
+    End Sub
 
     ' Opens the slip list from the menu with the option set, as the program chooses the editor
     Private Function List(ByVal Editor As String) As frmDSPhieuKham
