@@ -79,6 +79,7 @@ Public Class Dialogs
     Public Sub New(Optional ByVal Answer As DialogResult = DialogResult.Yes, Optional ByVal OnDialog As Action(Of Form) = Nothing)
         Me.Answer = Answer
         Me.OnDialog = OnDialog
+        Seen.UnionWith(Application.OpenForms.Cast(Of Form))
         Tmr.Start()
     End Sub
 

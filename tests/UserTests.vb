@@ -94,13 +94,47 @@ Public Class UserTests
         Assert.Equal(1, CInt(Scalar("Select Count(*) From sys_Users Where Password='" & vLibrary.mUsers.EncodePassword("admin") & "'")))
     End Sub
 
-    <Fact> Public Sub UserListOpensEditorsFromTheMenu()
-        Using New Dialogs(OnDialog:=Sub(f) f.Close())
-            CallOn(Main, "mnuQuanLyNSD_Click", Main, EventArgs.Empty)
+    Private Shared Sub SelectItem(ByVal l As ListView, ByVal Text As String)
+        l.SelectedItems.Clear()
+        l.Items.Cast(Of ListViewItem).Single(Function(x) x.Text = Text).Selected = True
+    End Sub
+
+    <Fact> Public Sub UserListAddsAUserMovesItIntoAGroupAndDeletesIt()
+        CallOn(Main, "mnuQuanLyNSD_Click", Main, EventArgs.Empty)
+        Dim l = Main.MdiChildren.OfType(Of vLibrary.frmUserList).Single()
+        Using New Dialogs(OnDialog:=Sub(f)
+                                        Dim u = CType(f, vLibrary.frmUser)
+                                        u.txtUserID.Text = "nv2"
+                                        u.txtUserName.Text = "Nhân viên 2"
+                                        Using New Dialogs(DialogResult.OK)
+                                            Click(u, "cmdWrite_Click")
+                                        End Using
+                                        u.Close()
+                                    End Sub)
+            Click(l, "cmdNewUser_Click")
         End Using
-        Dim l = Application.OpenForms.OfType(Of vLibrary.frmUserList).Single()
-        Dim names = l.lstUser.Items.Cast(Of ListViewItem).Select(Function(x) x.Text).ToList()
-        Assert.Contains("Administrator", names)
-        Assert.Contains("Administrators", names)
+        SelectItem(l.lstUser, "Administrators")
+        Using New Dialogs(OnDialog:=Sub(f)
+                                        Using New Dialogs(OnDialog:=Sub(c)
+                                                                        Dim cg = CType(c, vLibrary.frmChgGroup)
+                                                                        Using New Dialogs(DialogResult.Yes)
+                                                                            cg.lstUsers.Items.Cast(Of ListViewItem).Single(Function(x) x.Text = "nv2").Checked = True
+                                                                            cg.cmdAddMember.PerformClick()
+                                                                            Click(cg, "cmdOK_Click")
+                                                                        End Using
+                                                                    End Sub)
+                                            Click(f, "cmdAdd_Click")
+                                        End Using
+                                        f.Close()
+                                    End Sub)
+            Click(l, "cmdEdit_Click")
+        End Using
+        Assert.Equal("Administrators", Scalar("SELECT GroupID FROM sys_Users WHERE UserID='nv2'"))
+        SelectItem(l.lstUser, "nv2")
+        Using New Dialogs(DialogResult.Yes)
+            Click(l, "cmdDelete_Click")
+        End Using
+        Assert.DoesNotContain("nv2", l.lstUser.Items.Cast(Of ListViewItem).Select(Function(x) x.Text))
+        Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM sys_Users WHERE UserID='nv2'")))
     End Sub
 End Class
