@@ -11,6 +11,17 @@ Public Class UserTests
         Return f
     End Function
 
+    ' The enabled entries of the four menus that rights govern
+    Private Function EnabledItems() As String()
+        Dim enabled As New List(Of String)
+        For i = 0 To 3
+            For Each m As ToolStripItem In CType(Main.mnuMain.Items(i), ToolStripMenuItem).DropDownItems
+                If m.Enabled AndAlso TypeOf m Is ToolStripMenuItem Then enabled.Add(m.Name)
+            Next
+        Next
+        Return enabled.ToArray()
+    End Function
+
     <Fact> Public Sub LoginAtStartEnablesMenusAndShowsUser()
         Assert.Equal("Administrator", vPermission.uid)
         Assert.Equal("NSD:Administrator", Main.stUser.Text)
@@ -48,13 +59,15 @@ Public Class UserTests
             CallOn(Main, "mnuThayDoiNSD_Click", Main, EventArgs.Empty)
         End Using
         Assert.Equal("nv1", vPermission.uid)
-        Dim enabled As New List(Of String)
-        For i = 0 To 3
-            For Each m As ToolStripItem In CType(Main.mnuMain.Items(i), ToolStripMenuItem).DropDownItems
-                If m.Enabled AndAlso TypeOf m Is ToolStripMenuItem Then enabled.Add(m.Name)
-            Next
-        Next
-        Assert.Equal({"mnuNhanVien"}, enabled.ToArray())
+        Assert.Equal({"mnuNhanVien"}, EnabledItems())
+    End Sub
+
+    <Fact> Public Sub WithoutAUserOnlyLoginReopenAndExitStayEnabled()
+        Using New Dialogs(OnDialog:=Sub(f) Click(f, "cmdExit_Click"))
+            CallOn(Main, "mnuThayDoiNSD_Click", Main, EventArgs.Empty)
+        End Using
+        Assert.Equal("NSD:", Main.stUser.Text)
+        Assert.Equal({"mnuDangNhap", "mnuOpenDatabase", "mnuKetThuc"}, EnabledItems())
     End Sub
 
     <Fact> Public Sub BuiltInUserIsNotDeleted()
