@@ -3,6 +3,7 @@ Public Class SystemTests
     Inherits TestData
 
     <Fact> Public Sub SavedOptionsAreReadBackAtStart()
+        Dim oldName = vLibrary.vAppSetting.GetKeyValue("Config", "CompanyName", ""), oldCopies = vLibrary.vAppSetting.GetKeyValue("PhieuKham", "BanInPK", "0")
         Using New Dialogs(DialogResult.OK, Sub(f)
                                                Dim o = CType(f, ClinicManager.frmOption)
                                                o.txtCompanyName.Text = "Phòng khám An Bình"
@@ -17,6 +18,8 @@ Public Class SystemTests
         vLibrary.General.ReadOptions()
         Assert.Equal("Phòng khám An Bình", vLibrary.General.CompanyName)
         Assert.Equal("2", vLibrary.vAppSetting.GetKeyValue("PhieuKham", "BanInPK", "0"))
+        vLibrary.vAppSetting.SetKeyValue("Config", "CompanyName", oldName)
+        vLibrary.vAppSetting.SetKeyValue("PhieuKham", "BanInPK", oldCopies)
     End Sub
 
     Private Function LockForm(ByVal FromDate As String, ByVal ToDate As String) As ClinicManager.frmKhoaCT
