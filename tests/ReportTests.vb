@@ -1,5 +1,3 @@
-Imports CrystalDecisions.CrystalReports.Engine
-
 ' Báo cáo: each report form from frmMain's menu, its rows and parameters through clsReport
 Public Class ReportTests
     Inherits TestData

@@ -1,7 +1,3 @@
-Imports System.ComponentModel
-Imports ClinicManager
-Imports CrystalDecisions.CrystalReports.Engine
-
 ' Cập nhật > Phiếu khám bệnh with the option PhieuKham/LoaiPK = PhieuKham1 or PhieuKhamXN
 Public Class SlipEditorTests
     Inherits TestData

@@ -1,6 +1,3 @@
-Imports System.Security.Cryptography
-Imports System.Text
-
 ' Các hàm dùng chung cho NSD và nhóm NSD
 Public Module mUsers
     Public Const BuiltInUser As String = "Administrator"

@@ -1,6 +1,3 @@
-Imports System.Configuration
-Imports System.Data.Common
-
 ' Truy cập CSDL qua ADO.NET trung lập: nhà cung cấp lấy theo khoá "Provider" của App.config.
 Public Module vADO
     Public ServerName As String = ""

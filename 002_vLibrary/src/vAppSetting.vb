@@ -1,5 +1,3 @@
-Imports System.Configuration
-
 ' Thiết lập riêng của NSD (GetSetting/SaveSetting) và appSettings của tệp cấu hình chương trình
 Public Module vAppSetting
     Public Function GetKeyValue(ByVal Section As String, ByVal Key As String, Optional ByVal DefaultValue As String = "") As String
