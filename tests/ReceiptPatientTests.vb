@@ -87,21 +87,26 @@ Public Class ReceiptPatientTests
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM PhieuThu WHERE Locked=1 AND SoTien=2000")))
     End Sub
 
-    <Fact> Public Sub ReceiptWithoutAmountIsRefused()
-        Dim l = Child(Of ClinicManager.frmDSPhieuThu)("mnuPhieuChi_Click")
+    ' Opens a new entry from the list, lets Fill type into it, saves, and gives the messages shown
+    Private Shared Function SaveNew(ByVal List As Form, ByVal Fill As Action(Of Form)) As List(Of String)
         Dim msgs As New List(Of String)
         Using New Dialogs(OnDialog:=Sub(f)
-                                        Dim p = CType(f, ClinicManager.frmPhieuThu)
-                                        FillReceipt(p, "")
+                                        Fill(f)
                                         Using d As New Dialogs(DialogResult.OK)
-                                            Click(p, "btnSave_Click")
+                                            Click(f, "btnSave_Click")
                                             Application.DoEvents()
                                             msgs.AddRange(d.Messages)
                                         End Using
-                                        p.Close()
+                                        f.Close()
                                     End Sub)
-            Click(l, "btnNew_Click")
+            Click(List, "btnNew_Click")
         End Using
+        Return msgs
+    End Function
+
+    <Fact> Public Sub ReceiptWithoutAmountIsRefused()
+        Dim l = Child(Of ClinicManager.frmDSPhieuThu)("mnuPhieuChi_Click")
+        Dim msgs = SaveNew(l, Sub(f) FillReceipt(CType(f, ClinicManager.frmPhieuThu), ""))
         Assert.Contains("số tiền", msgs.Single())
         Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM PhieuThu")))
     End Sub
@@ -129,17 +134,8 @@ Public Class ReceiptPatientTests
 
     <Fact> Public Sub PatientWithoutNameIsRefused()
         Dim l = Child(Of ClinicManager.frmDSBenhNhan)("mnuBenhNhan_Click")
-        Dim msgs As New List(Of String)
-        Using New Dialogs(OnDialog:=Sub(f)
-                                        Using d As New Dialogs(DialogResult.OK)
-                                            Click(f, "btnSave_Click")
-                                            Application.DoEvents()
-                                            msgs.AddRange(d.Messages)
-                                        End Using
-                                        f.Close()
-                                    End Sub)
-            Click(l, "btnNew_Click")
-        End Using
+        Dim msgs = SaveNew(l, Sub(f)
+                              End Sub)
         Assert.Contains("tên", msgs.Single())
         Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM BenhNhan")))
     End Sub
