@@ -26,6 +26,7 @@ Partial Public Class frmLuongSP
         lblMsg.Text = "Thêm mới dịch vụ"
 
         Call csDichVu.SetTextSelID(txtMaDV)
+        Call csDichVu.SetTextSel(txtTenDV)
 
         csDichVu.gSql = "SELECT MADV,TenDV FROM DichVu WHERE MADV"
         csDichVu.iSql = "SELECT MADV,TenDV FROM DichVu WHERE TenDV"

@@ -22,7 +22,7 @@ Partial Public Class frmPhieuKham_XN
                 Txt = Replace(Txt, "at", IIf(Txt.Trim.Length > 2, "(Âm tính)", "Âm tính"))
                 Txt = Replace(Txt, "dt", IIf(Txt.Trim.Length > 2, "(Dương tính)", "Dương tính"))
 
-                Me.dtgDichVu.Item("dtKetQua", e.RowIndex).Value = Txt
+                If Txt <> CString(Me.dtgDichVu.Item("dtKetQua", e.RowIndex).Value) Then Me.dtgDichVu.Item("dtKetQua", e.RowIndex).Value = Txt
             End If
         End If
     End Sub

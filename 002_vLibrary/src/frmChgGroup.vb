@@ -91,7 +91,7 @@ Partial Friend Class frmChgGroup
         If ans <> vbYes Then Exit Sub
 
         ' Moves happen only in the lists; nothing is written until OK.
-        mListView.MoveItem(tSource, tTarget, "'Admin','User'")
+        mListView.MoveItem(tSource, tTarget, "'" & mUsers.BuiltInUser & "'")
         cmdOK.Enabled = True
     End Sub
 

@@ -202,17 +202,19 @@ Public Class JetConnection
         _dateCols = Nothing
     End Sub
 
-    ''' <summary>Column names of a table in order, for INSERT without a column list.</summary>
-    Friend Function TableColumns(ByVal schema As String, ByVal table As String) As List(Of String)
+    ''' <summary>Column names of a table in order, for INSERT without a column list; with
+    ''' numbersOnly, those of its number columns, into which Jet converts text.</summary>
+    Friend Function TableColumns(ByVal schema As String, ByVal table As String, Optional ByVal numbersOnly As Boolean = False) As List(Of String)
         Dim res As New List(Of String)
         Using cmd = Inner.CreateCommand()
             cmd.Transaction = If(Tx Is Nothing, Nothing, Tx.Inner)
-            cmd.CommandText = "SELECT name FROM pragma_table_info(@t, @s)"
+            cmd.CommandText = "SELECT name, type FROM pragma_table_info(@t, @s)"
             cmd.Parameters.AddWithValue("@t", table)
             cmd.Parameters.AddWithValue("@s", schema)
             Using r = cmd.ExecuteReader()
                 While r.Read()
-                    res.Add(r.GetString(0))
+                    Dim ty = JetDataReader.TypeOfDecl(r.GetString(1))
+                    If Not numbersOnly OrElse ty Is GetType(Double) OrElse ty Is GetType(Integer) Then res.Add(r.GetString(0))
                 End While
             End Using
         End Using

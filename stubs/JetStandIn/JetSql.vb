@@ -169,7 +169,7 @@ Friend Module JetSql
         For i = 1 To t.Count - 1
             If t(i).Kind = TK.Str AndAlso t(i - 1).IsWord("LIKE") Then t(i) = New Tok(TK.Str, t(i).Text.Replace("*", "%").Replace("?", "_"))
         Next
-        If Not st.IsDdl Then MarkDates(t, st, cn)
+        If Not st.IsDdl Then MarkValues(t, st, cn)
         For Each x In t
             If x.Kind = TK.Param Then st.Params.Add(x.Index)
         Next
@@ -229,8 +229,10 @@ Friend Module JetSql
 
     ''' <summary>Dates written as text (dd/mm/yyyy from the program's fr-FR culture) against a date
     ''' column, in a comparison, BETWEEN, SET or INSERT ... VALUES, become ISO text; ? placeholders in
-    ''' those places are marked so that text bound to them is turned the same way.</summary>
-    Private Sub MarkDates(ByVal t As List(Of Tok), ByVal st As JetStatement, ByVal cn As JetConnection)
+    ''' those places are marked so that text bound to them is turned the same way. Text written into a
+    ''' number column by INSERT ... VALUES or UPDATE ... SET is read with the current culture (the
+    ''' program writes 7,5) and becomes a number, as Jet converts it.</summary>
+    Private Sub MarkValues(ByVal t As List(Of Tok), ByVal st As JetStatement, ByVal cn As JetConnection)
         Dim cols As HashSet(Of String) = Nothing
         Dim isDate = Function(name As String) As Boolean
                          If name Is Nothing Then Return False
@@ -245,17 +247,26 @@ Friend Module JetSql
                            t(i) = New Tok(TK.Str, ToIso(d))
                        End If
                    End Sub
+        Dim num = Sub(i As Integer)
+                      Dim x As Double
+                      If t(i).Kind = TK.Str AndAlso Double.TryParse(t(i).Text, NumberStyles.Float, CultureInfo.CurrentCulture, x) Then t(i) = New Tok(TK.Num, x.ToString("R", CultureInfo.InvariantCulture))
+                  End Sub
         For i = 0 To t.Count - 1
             If t(i).Kind = TK.Param OrElse (t(i).Kind = TK.Str AndAlso Not IsIso(t(i).Text) AndAlso ParseDate(t(i).Text, False, New DateTime)) Then
                 If isDate(DateContext(t, i)) Then mark(i)
             End If
         Next
+        If t.Count > 3 AndAlso t(0).IsWord("UPDATE") Then
+            Dim k = 1, parts = TableAt(t, k), e = FindTop(t, "WHERE")
+            If parts.Count = 0 OrElse k >= t.Count OrElse Not t(k).IsWord("SET") Then Return
+            Dim nums = cn.TableColumns(If(parts.Count > 1, parts(0), "main"), parts(parts.Count - 1), True)
+            If e < 0 Then e = t.Count
+            For j = k + 1 To e - 3
+                If (t(j - 1).IsWord("SET") OrElse t(j - 1).IsOp(",")) AndAlso t(j + 1).IsOp("=") AndAlso (j + 3 = e OrElse t(j + 3).IsOp(",")) AndAlso nums.Contains(t(j).Text, StringComparer.OrdinalIgnoreCase) Then num(j + 2)
+            Next
+        End If
         If t.Count > 3 AndAlso t(0).IsWord("INSERT") AndAlso t(1).IsWord("INTO") Then
-            Dim k = 2, parts As New List(Of String), names As List(Of String) = Nothing
-            While k < t.Count AndAlso t(k).IsName
-                parts.Add(t(k).Text) : k += 1
-                If k < t.Count AndAlso t(k).IsOp(".") Then k += 1 Else Exit While
-            End While
+            Dim k = 2, parts = TableAt(t, k), names As List(Of String) = Nothing
             If k < t.Count AndAlso t(k).IsOp("(") Then
                 Dim e = CloseOf(t, k)
                 names = New List(Of String)
@@ -266,10 +277,12 @@ Friend Module JetSql
             End If
             If parts.Count = 0 OrElse k + 1 >= t.Count OrElse Not t(k).IsWord("VALUES") OrElse Not t(k + 1).IsOp("(") Then Return
             If names Is Nothing Then names = cn.TableColumns(If(parts.Count > 1, parts(0), "main"), parts(parts.Count - 1))
+            Dim nums = cn.TableColumns(If(parts.Count > 1, parts(0), "main"), parts(parts.Count - 1), True)
             Dim close = CloseOf(t, k + 1), start = k + 2, n = 0, depth = 0
             For j = k + 2 To close
                 If j = close OrElse (depth = 0 AndAlso t(j).IsOp(",")) Then
                     If j - start = 1 AndAlso n < names.Count AndAlso isDate(names(n)) Then mark(start)
+                    If j - start = 1 AndAlso n < names.Count AndAlso nums.Contains(names(n), StringComparer.OrdinalIgnoreCase) Then num(start)
                     n += 1 : start = j + 1
                 ElseIf t(j).IsOp("(") Then
                     depth += 1
@@ -279,6 +292,16 @@ Friend Module JetSql
             Next
         End If
     End Sub
+
+    ''' <summary>The [schema.]table name that starts at k, in its parts; k moves past it.</summary>
+    Private Function TableAt(ByVal t As List(Of Tok), ByRef k As Integer) As List(Of String)
+        Dim parts As New List(Of String)
+        While k < t.Count AndAlso t(k).IsName
+            parts.Add(t(k).Text) : k += 1
+            If k < t.Count AndAlso t(k).IsOp(".") Then k += 1 Else Exit While
+        End While
+        Return parts
+    End Function
 
     ''' <summary>The column a value at i is compared with or set into, if it is a plain column.</summary>
     Private Function DateContext(ByVal t As List(Of Tok), ByVal i As Integer) As String
