@@ -239,10 +239,18 @@ Public Class CatalogueTests
         Assert.Equal(1, Count("Select Count(*) From TiLeLuongCD"))
     End Sub
 
+    ' Types a code into a lookup's code box and leaves it, as a user does
+    Private Shared Function TypeCode(ByVal box As TextBox, ByVal Code As String) As Boolean
+        Dim e As New CancelEventArgs()
+        box.Text = Code
+        CallOn(box, "OnValidating", e)
+        Return e.Cancel
+    End Function
+
     ' Fills and saves the product rate dialog that frmDSLuongSP opens, saving twice when Rate2 is given
     Private Shared Sub FillRate(ByVal f As Form, ByVal Code As String, ByVal Rate As String, Optional ByVal Rate2 As String = "")
         Dim s = CType(f, ClinicManager.frmLuongSP)
-        If Code <> "" Then s.txtMaDV.Text = Code : s.txtNgayTD.Text = "05/01/2020"
+        If Code <> "" Then TypeCode(s.txtMaDV, Code) : s.txtNgayTD.Text = "05/01/2020"
         s.txtTiLeLuongSP.Text = Rate
         Click(s, "btnSave_Click")
         If Rate2 <> "" Then s.txtTiLeLuongSP.Text = Rate2 : Click(s, "btnSave_Click")
@@ -252,12 +260,13 @@ Public Class CatalogueTests
     <Fact> Public Sub ProductRatesFromMenu()
         AddServices()
         Dim f = Open(Of ClinicManager.frmDSLuongSP)("mnuTiLeLuongSP_Click")
-        Using d As New Dialogs(DialogResult.Yes, Sub(x) FillRate(x, "XN01", "5", "6"))
+        Using d As New Dialogs(DialogResult.Yes, Sub(x) FillRate(x, "XN01", "5", "7,5"))
             Click(f, "btnNew_Click")
             Assert.Empty(d.Messages)
         End Using
+        Assert.Equal({"XN01", "Xét nghiệm máu", "7,5"}, f.lstDichVu.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Take(3).Select(Function(x) x.Text).ToArray())
         ' The second save updates the new rate (and, as every edit does, dates it today)
-        Assert.Equal(6.0, Scalar("Select TiLe From TiLeLuongSP Where MaDV='XN01'"))
+        Assert.Equal(7.5, Scalar("Select TiLe From TiLeLuongSP Where MaDV='XN01'"))
         Click(f, "btnView_Click")
         Assert.Equal("XN01_" & Today.ToString("dd/MM/yyyy"), f.lstDichVu.Items(0).SubItems(5).Text)
         Assert.Equal("Xét nghiệm máu", f.lstDichVu.Items(0).SubItems(1).Text)
@@ -275,5 +284,44 @@ Public Class CatalogueTests
         End Using
         Assert.Equal(0, Count("Select Count(*) From TiLeLuongSP"))
         Assert.Empty(Codes(f.lstDichVu))
+    End Sub
+
+    <Fact> Public Sub UnknownServiceCodeIsRefusedInTheRateDialog()
+        Dim f = Open(Of ClinicManager.frmDSLuongSP)("mnuTiLeLuongSP_Click")
+        Dim kept As Boolean, said As New List(Of String)
+        Using New Dialogs(OnDialog:=Sub(x)
+                                        Using m As New Dialogs(DialogResult.OK)
+                                            Dim box = CType(x, ClinicManager.frmLuongSP).txtMaDV
+                                            kept = TypeCode(box, "ZZZ")
+                                            said.AddRange(m.Messages)
+                                            TypeCode(box, "")
+                                            x.Close()
+                                        End Using
+                                    End Sub)
+            Click(f, "btnNew_Click")
+        End Using
+        Assert.True(kept)
+        Assert.Equal("Mã số ZZZ không có trong danh mục", said(0))
+    End Sub
+
+    <Fact> Public Sub DecimalRateTypedInAServiceIsStoredAsANumber()
+        Dim f = Open(Of ClinicManager.frmDSDichVu)("mnuDichVu_Click")
+        Using New Dialogs(DialogResult.Yes, Sub(x)
+                                                CType(x, ClinicManager.frmDichVu).txtTiLeLuongSP.Text = "7,5"
+                                                FillService(x, "XN01", "Xét nghiệm máu", "50000")
+                                            End Sub)
+            Click(f, "btnNew_Click")
+        End Using
+        Assert.Equal(7.5, Scalar("Select TiLeLuongSP From DichVu Where MaDV='XN01'"))
+        Click(f, "btnView_Click")
+        Assert.Equal("7,5", f.lstDichVu.Items(0).SubItems(4).Text)
+        Dim shown = ""
+        Using New Dialogs(DialogResult.Yes, Sub(x)
+                                                shown = CType(x, ClinicManager.frmDichVu).txtTiLeLuongSP.Text
+                                                x.Close()
+                                            End Sub)
+            Click(f, "btnEdit_Click")
+        End Using
+        Assert.Equal("7,5", shown)
     End Sub
 End Class

@@ -146,6 +146,37 @@ Public Class SlipEditorTests
         Assert.Equal(20000.0, CDbl(Scalar("SELECT TienCD FROM PhieuKhamCT WHERE MaDV='SA'")))
     End Sub
 
+    ' Types Text in a result cell through the grid's editing control, then leaves the cell, as a user does
+    Private Shared Sub TypeResult(ByVal g As DataGridView, ByVal Row As Integer, ByVal Text As String)
+        g.CurrentCell = g.Rows(Row).Cells("dtKetQua")
+        g.BeginEdit(True)
+        g.EditingControl.Text = Text
+        g.EndEdit()
+    End Sub
+
+    <Fact> Public Sub ResultShorthandIsExpandedSavedAndShownAgain()
+        Modal(Of frmPhieuKham_XN)(Sub() Toolbar("PhieuKhamXN"),
+            Sub(f)
+                f.txtHoTen.Text = "Trần Thị B"
+                Click(f, "btnSave_Click")
+                Modal(Of frmDichVuLC1)(Sub() Click(f, "btnSelDichVu_Click"),
+                    Sub(p)
+                        For Each r As DataGridViewRow In p.dtgDV.Rows
+                            r.Cells(0).Value = True
+                        Next
+                        Click(p, "btnOK_Click")
+                    End Sub)
+                TypeResult(f.dtgDichVu, 0, "bt")
+                TypeResult(f.dtgDichVu, 1, "bt at")
+                Click(f, "btnSave_Click")
+            End Sub)
+        Assert.Equal("Bình thường|(Bình thường) (Âm tính)", String.Join("|", vADO.OpenTable("SELECT KetQua FROM PhieuKhamCT ORDER BY MaPKCT", "CT").Rows.Cast(Of DataRow).Select(Function(r) r(0))))
+        Dim ds = List("PhieuKhamXN")
+        ds.lstPhieuKham.Items(0).Selected = True
+        Modal(Of frmPhieuKham_XN)(Sub() Click(ds, "btnEdit_Click"),
+            Sub(f) Assert.Equal({"Bình thường", "(Bình thường) (Âm tính)"}, f.dtgDichVu.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("dtKetQua").Value)).ToArray()))
+    End Sub
+
     <Fact> Public Sub ServiceUntickedInThePickerLeavesTheSlip()
         Dim ds = List("PhieuKhamXN")
         Modal(Of frmPhieuKham_XN)(Sub() Click(ds, "btnNew_Click"),

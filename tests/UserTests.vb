@@ -112,6 +112,45 @@ Public Class UserTests
         l.Items.Cast(Of ListViewItem).Single(Function(x) x.Text = Text).Selected = True
     End Sub
 
+    ' Edits the group from the user list, ticks the users among its non-members in frmChgGroup, adds them and saves
+    Private Shared Function ChangeMembers(ByVal l As vLibrary.frmUserList, ByVal Group As String, ByVal ParamArray Users() As String) As String()
+        Dim members As String() = Nothing
+        SelectItem(l.lstUser, Group)
+        Using New Dialogs(OnDialog:=Sub(f)
+                                        Using New Dialogs(OnDialog:=Sub(c)
+                                                                        Dim cg = CType(c, vLibrary.frmChgGroup)
+                                                                        Using New Dialogs(DialogResult.Yes)
+                                                                            For Each i As ListViewItem In cg.lstUsers.Items
+                                                                                i.Checked = Users.Contains(i.Text)
+                                                                            Next
+                                                                            cg.cmdAddMember.PerformClick()
+                                                                            members = cg.lstMembers.Items.Cast(Of ListViewItem).Select(Function(x) x.Text).ToArray()
+                                                                            cg.cmdOK.PerformClick()
+                                                                        End Using
+                                                                    End Sub)
+                                            Click(f, "cmdAdd_Click")
+                                        End Using
+                                        f.Close()
+                                    End Sub)
+            Click(l, "cmdEdit_Click")
+        End Using
+        Return members
+    End Function
+
+    <Fact> Public Sub BuiltInUserStaysInAdministratorsAndKeepsEveryRight()
+        Exec("INSERT INTO sys_Groups (GroupID, GroupName) VALUES ('NHOM2', 'Nhóm 2')")
+        Assert.Equal("", New vLibrary.clsUsers().AddUser("", "nv1", "Nhân viên 1", "", "", "123"))
+        CallOn(Main, "mnuQuanLyNSD_Click", Main, EventArgs.Empty)
+        Dim l = Main.MdiChildren.OfType(Of vLibrary.frmUserList).Single()
+        Assert.Equal({"nv1"}, ChangeMembers(l, "NHOM2", "Administrator", "nv1"))
+        Assert.Equal("Administrators|NHOM2", Scalar("SELECT A.GroupID+'|'+B.GroupID FROM sys_Users A, sys_Users B WHERE A.UserID='Administrator' AND B.UserID='nv1'"))
+        Using New Dialogs(OnDialog:=Sub(f) Login(f, "Administrator", "admin"))
+            CallOn(Main, "mnuThayDoiNSD_Click", Main, EventArgs.Empty)
+        End Using
+        Dim rights = ClinicManager.cGeneral.cPhanQuyenCT
+        Assert.True(rights.Count > 0 AndAlso Enumerable.Range(1, CInt(rights.Count)).All(Function(i) rights(i).Value = 1))
+    End Sub
+
     <Fact> Public Sub UserListAddsAUserMovesItIntoAGroupAndDeletesIt()
         CallOn(Main, "mnuQuanLyNSD_Click", Main, EventArgs.Empty)
         Dim l = Main.MdiChildren.OfType(Of vLibrary.frmUserList).Single()
@@ -126,22 +165,7 @@ Public Class UserTests
                                     End Sub)
             Click(l, "cmdNewUser_Click")
         End Using
-        SelectItem(l.lstUser, "Administrators")
-        Using New Dialogs(OnDialog:=Sub(f)
-                                        Using New Dialogs(OnDialog:=Sub(c)
-                                                                        Dim cg = CType(c, vLibrary.frmChgGroup)
-                                                                        Using New Dialogs(DialogResult.Yes)
-                                                                            cg.lstUsers.Items.Cast(Of ListViewItem).Single(Function(x) x.Text = "nv2").Checked = True
-                                                                            cg.cmdAddMember.PerformClick()
-                                                                            Click(cg, "cmdOK_Click")
-                                                                        End Using
-                                                                    End Sub)
-                                            Click(f, "cmdAdd_Click")
-                                        End Using
-                                        f.Close()
-                                    End Sub)
-            Click(l, "cmdEdit_Click")
-        End Using
+        ChangeMembers(l, "Administrators", "nv2")
         Assert.Equal("Administrators", Scalar("SELECT GroupID FROM sys_Users WHERE UserID='nv2'"))
         SelectItem(l.lstUser, "nv2")
         Using New Dialogs(DialogResult.Yes)
