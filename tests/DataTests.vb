@@ -10,6 +10,12 @@ Public Class DataTests
         Assert.Equal(#12/3/2026#, t.Rows(0)("NgayPS"))
     End Sub
 
+    <Fact> Public Sub TextIntoNumberColumnsIsReadInTheProgramsCultureAndTextColumnsKeepIt()
+        Exec("INSERT INTO DichVu (MaDV,TenDV,DonGia,TiLeLuongSP) VALUES ('001','7,5','50000','7,5')")
+        Exec("UPDATE DichVu SET TiLeLuongSP='2,25',TenDV='0,50' WHERE MaDV='001'")
+        Assert.Equal("001|0,50| 50000| 2.25", Scalar("SELECT MaDV+'|'+TenDV+'|'+Str(DonGia)+'|'+Str(TiLeLuongSP) FROM DichVu"))
+    End Sub
+
     <Fact> Public Sub SqlToTmpFileFillsTheTemporaryTable()
         Exec("INSERT INTO ChucVu(MaChucVu,TenChucVu) VALUES('KT','Kế toán')")
         Using d As New Dialogs(DialogResult.OK)

@@ -146,12 +146,12 @@ Public Class SlipEditorTests
         Assert.Equal(20000.0, CDbl(Scalar("SELECT TienCD FROM PhieuKhamCT WHERE MaDV='SA'")))
     End Sub
 
-    ' Types Text in a result cell through the grid's editing control, then leaves the cell, as a user does
+    ' Types Text in a result cell through the grid's editing control and presses Enter, as a user does
     Private Shared Sub TypeResult(ByVal g As DataGridView, ByVal Row As Integer, ByVal Text As String)
         g.CurrentCell = g.Rows(Row).Cells("dtKetQua")
         g.BeginEdit(True)
         g.EditingControl.Text = Text
-        g.EndEdit()
+        CallOn(g.EditingControl, "OnKeyDown", New KeyEventArgs(Keys.Enter))
     End Sub
 
     <Fact> Public Sub ResultShorthandIsExpandedSavedAndShownAgain()
