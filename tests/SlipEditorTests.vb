@@ -146,6 +146,17 @@ Public Class SlipEditorTests
         Assert.Equal(20000.0, CDbl(Scalar("SELECT TienCD FROM PhieuKhamCT WHERE MaDV='SA'")))
     End Sub
 
+    ' Ticks in the picker frmDichVuLC1 the services whose codes are in Codes, unticks the others, and confirms
+    Private Shared Sub Pick(ByVal f As Form, ByVal Codes As String)
+        Modal(Of frmDichVuLC1)(Sub() Click(f, "btnSelDichVu_Click"),
+            Sub(p)
+                For Each r As DataGridViewRow In p.dtgDV.Rows
+                    r.Cells(0).Value = Codes.Contains(r.Cells("dtMaDV").Value)
+                Next
+                Click(p, "btnOK_Click")
+            End Sub)
+    End Sub
+
     ' Types Text in a result cell through the grid's editing control and presses Enter, as a user does
     Private Shared Sub TypeResult(ByVal g As DataGridView, ByVal Row As Integer, ByVal Text As String)
         g.CurrentCell = g.Rows(Row).Cells("dtKetQua")
@@ -159,13 +170,7 @@ Public Class SlipEditorTests
             Sub(f)
                 f.txtHoTen.Text = "Trần Thị B"
                 Click(f, "btnSave_Click")
-                Modal(Of frmDichVuLC1)(Sub() Click(f, "btnSelDichVu_Click"),
-                    Sub(p)
-                        For Each r As DataGridViewRow In p.dtgDV.Rows
-                            r.Cells(0).Value = True
-                        Next
-                        Click(p, "btnOK_Click")
-                    End Sub)
+                Pick(f, "SA XN")
                 TypeResult(f.dtgDichVu, 0, "bt")
                 TypeResult(f.dtgDichVu, 1, "bt at")
                 Click(f, "btnSave_Click")
@@ -183,15 +188,8 @@ Public Class SlipEditorTests
             Sub(f)
                 f.txtHoTen.Text = "Trần Thị B"
                 Click(f, "btnSave_Click")
-                For Each pick In {"SA XN", "XN"}
-                    Modal(Of frmDichVuLC1)(Sub() Click(f, "btnSelDichVu_Click"),
-                        Sub(p)
-                            For Each r As DataGridViewRow In p.dtgDV.Rows
-                                r.Cells(0).Value = pick.Contains(r.Cells("dtMaDV").Value)
-                            Next
-                            Click(p, "btnOK_Click")
-                        End Sub)
-                Next
+                Pick(f, "SA XN")
+                Pick(f, "XN")
                 Assert.Equal(50000, f.txtTongTienDV.Value)
             End Sub)
         Assert.Equal("XN", Scalar("SELECT MaDV FROM PhieuKhamCT"))
