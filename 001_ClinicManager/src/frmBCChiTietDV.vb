@@ -62,7 +62,7 @@ Public Class frmBCChiTietDV
 
         mListView.ViewInfo(lstDichVu, lSql, 0, "MaBN", "NgayKham", NameFld, "+SoLuong", _
                 "+DonGia", "+SoTien", "TenBSCD", "+TileLuongCD", "TenBSTH", "+TileLuongSP")
-        ' Printing reuses this query, so the report shows the rows from the last View, not the
+        ' Printing reuses this query and rebuilds it first, so the report shows the rows for the
         ' current filter settings.
         SqlFilter = lSql
 
@@ -103,6 +103,7 @@ Public Class frmBCChiTietDV
         Dim NgayIn As System.DateTime
         Dim lNgay As String
         lReportName = "TENDV"
+        Call ListData()
         rFilter = SqlFilter
 
         If txtMaBSCD.SelectedValue <> "" Then BSCD = txtMaBSCD.Text
