@@ -30,6 +30,8 @@ Public Class frmBenhNhan
         ' A disabled New button is the add-mode flag. btnSave_Click picks its message from it, and
         ' FormClosing uses it to decide whether to offer a save.
         btnNew.Enabled = False
+        btnAdd.Enabled = True
+        CurrentDetailId = 0
         lstBenhNhanCT.Items.Clear()
 
         lblMsg.Text = "Thêm mới bệnh nhân"
@@ -332,6 +334,8 @@ Public Class frmBenhNhan
         ' saves. tbcDetail_SelectedIndexChanged keeps the caption in step.
         If tbcDetail.SelectedIndex = 0 Then
             lstBenhNhanCT_DoubleClick(sender, e)
+        ElseIf CurrentId = "" Then
+            msg.MgBox("Bạn cần nhập đầy đủ các thông tin ở Phần bệnh nhân sau đó nhấn nút ghi mới thêm được phần lịch khám")
         ElseIf ValidDetailControl() Then
             Dim bSaveOK As Boolean
             Dim TmpDetailId As Long
@@ -403,7 +407,11 @@ Public Class frmBenhNhan
                     err = DeleteItemDetail(sID)
                     ' The list row is removed only when the delete reported no error, so the list
                     ' never drops a row that is still stored.
-                    If err = "" Then mListView.RemoveItem(lstBenhNhanCT, lstBenhNhanCT.SelectedIndices(0))
+                    If err = "" Then
+                        mListView.RemoveItem(lstBenhNhanCT, lstBenhNhanCT.SelectedIndices(0))
+                    Else
+                        msg.MgBox("Không thể xoá được lịch khám. Lỗi là:" & vADO.GetErrorString(err))
+                    End If
                 End If
             End If
         End If
