@@ -104,6 +104,8 @@ Public Class frmDSLuongSP
                 ' list is not reloaded.
                 mListView.RemoveItem(lstDichVu, lstDichVu.SelectedIndices(0))
                 lstDichVu.Focus()
+            Else
+                msg.MgBox(sError, vLibrary.Buttons.vbOKOnly, "Thông báo", , False)
             End If
 
         End If
