@@ -114,7 +114,7 @@ Partial Class frmKhoaCT
         Me.lblNgayKT.Name = "lblNgayKT"
         Me.lblNgayKT.Size = New System.Drawing.Size(60, 17)
         Me.lblNgayKT.TabIndex = 10
-        Me.lblNgayKT.Text = "Từ ngày"
+        Me.lblNgayKT.Text = "Đến ngày"
         '
         'txtNgayKT
         '
