@@ -255,13 +255,13 @@ Public Class frmLoaiDM
             Exit Sub
         End If
         ' Kiem tra xem mau tin co duoc phep xoa hay khong?
-        If CheckDenyDel(CurrentId) Then
+        If CheckDenyDel(lstLoaiDM.SelectedItems(0).Text) Then
             vLibrary.msg.MgBox("Danh mục vừa chọn không được phép xoá, hãy kiểm tra lại.", vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
             Exit Sub
         End If
         msg = vLibrary.msg.MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", vLibrary.Buttons.vbYesNo, "Thông báo", vLibrary.IconValue.vbNone, False)
         If msg = vbYes Then
-            ok = DeleteItem(CurrentId)
+            ok = DeleteItem(lstLoaiDM.SelectedItems(0).Text)
             ' An empty return means the delete succeeded. The list row is removed only then.
             If ok = "" Then
                 lblMsg.Text = "Bản ghi đã được xoá"
