@@ -155,8 +155,8 @@ Public Class frmLoaiDV
     Private Sub lstLoaiDV_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstLoaiDV.SelectedIndexChanged
         Dim Id As String = ""
         ' Offers to save a pending new entry before ViewItem below overwrites the text boxes. This
-        ' also runs when the selection is cleared, since the event fires then too.
-        If CurrentId = "" And ValidControl(False) Then
+        ' is skipped when the selection is cleared, since the event fires then too.
+        If CurrentId = "" And lstLoaiDV.SelectedIndices.Count > 0 And ValidControl(False) Then
             Dim Ret As Long
             Ret = MgBox("Bạn có muốn ghi lại dữ liệu vừa nhập không?", Buttons.vbYesNo)
             Select Case Ret
@@ -222,9 +222,8 @@ Public Class frmLoaiDV
         Ret = MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", Buttons.vbYesNo)
         Select Case Ret
             Case 6 'MsgYes
-                ' Deletes by CurrentId, which SelectedIndexChanged sets to the selected row's
-                ' code.
-                errstring = Me.DeleteItem(CurrentId)
+                ' Deletes by the selected row's code.
+                errstring = Me.DeleteItem(lstLoaiDV.SelectedItems(0).Text)
                 If errstring = "" Then
                     lblMsg.Text = "Bản ghi đã được xoá"
                     mListView.RemoveItem(lstLoaiDV, lstLoaiDV.SelectedIndices(0))
