@@ -224,8 +224,8 @@ Public Class frmNhanVien
             Exit Sub
         End If
         If msg.MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", Buttons.vbYesNo) <> MsgBoxResult.Yes Then Exit Sub
-        ' CurrentId follows the selected row through SelectedIndexChanged.
-        strError = DeleteItem(CurrentId)
+        ' The key is the text of the selected row, the same row that is removed from the list.
+        strError = DeleteItem(lstNhanVien.SelectedItems(0).Text)
         If strError = "" Then
             lblMsg.Text = "Bản ghi đã được xoá"
             ' The list row is removed only after the database delete returns no error.
