@@ -41,9 +41,9 @@ Partial Public Class frmPhieuKham
         cMABN.SetTextSelID(txtMABN)
         cMABN.gSql = "SELECT MABN,TenBN FROM BenhNhan WHERE MABN "
         ' Name search runs over name, a space and the phone, so typing a phone number also finds
-        ' the patient. In SQL Server a NULL DienThoai makes the whole expression NULL, so that
-        ' patient matches no text.
-        cMABN.iSql = "SELECT MABN,TenBN+ ' (' + DienThoai + ')' FROM BenhNhan WHERE TenBN + ' ' + DienThoai "
+        ' the patient. A NULL DienThoai would make the whole expression NULL, so it is read as
+        ' empty text.
+        cMABN.iSql = "SELECT MABN,TenBN+ ' (' + IIF(IsNull(DienThoai),'',DienThoai) + ')' FROM BenhNhan WHERE TenBN + ' ' + IIF(IsNull(DienThoai),'',DienThoai) "
 
         cMABN.PreFix = "*"
         cMABN.KeyEnter = vLibrary.vConvert.CIng(Keys.F4)
