@@ -121,7 +121,7 @@ Partial Public Class frmPhieuKham
             StrID = vSql.SqlInsert(StrID, "GhiChu", txtGhiChu.Text, 0, 10)
             StrID = vSql.SqlInsert(StrID, "KhauTru", txtTongKhauTru.Value, 0, 10)
             StrID = vSql.SqlInsert(StrID, "ChietKhau", txtChietKhau.Value, 0, 10)
-            StrID = vSql.SqlInsert(StrID, "SoTien", txtTongTien.Value, 0, 10)
+            StrID = vSql.SqlInsert(StrID, "SoTien", txtTongTienDV.Value, 0, 10)
             StrID = vSql.SqlInsert(StrID, "TienKhac", 0, 0, 10)
             StrID = vSql.SqlInsert(StrID, "IDUSER", vLibrary.vPermission.uid, 0, 10)
             StrID = vSql.SqlInsert(StrID, "LoaiPK", LoaiPK, 0, 10)
@@ -169,6 +169,7 @@ Partial Public Class frmPhieuKham
             sStr = vSql.SqlUpdate(sStr, "ChietKhau", txtChietKhau.Value)
             sStr = vSql.SqlUpdate(sStr, "TienCTV", txtTienCTV.Value)
             sMsg = ado.ExcuteSQL(sStr)
+            If sMsg <> "" Then msg.MgBox("Không thể lưu được dữ liệu. Lỗi là:" & ado.GetErrorString(sMsg))
         End If
     End Sub
     Public Sub AddToListView()
