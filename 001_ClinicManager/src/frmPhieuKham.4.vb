@@ -252,7 +252,7 @@ Partial Public Class frmPhieuKham
                 If p >= 0 Then
                     Lst = lstDichVu
                     ReDim strTmp(9)
-                    strTmp(0) = p
+                    strTmp(0) = p + 1
                     strTmp(1) = txtMaDV.Text.Trim
                     strTmp(2) = txtTenDV.Text.Trim
                     strTmp(3) = txtSoLuong.Text
