@@ -206,7 +206,7 @@ Partial Public Class frmPhieuKham1
         OKSave = SaveData(CurrentId)
 
         If OKSave Then
-            lblMsg.Text = IIf(CurrentId <> "", "Đã được sửa thành công", "Đã thêm thành công")
+            lblMsg.Text = IIf(OldCurrentId <> "", "Đã được sửa thành công", "Đã thêm thành công")
             If Not lstParent Is Nothing Then AddToListView()
             If btnNew.Enabled = False Then
                 btnAdd.Focus()
@@ -332,7 +332,7 @@ Partial Public Class frmPhieuKham1
             ' Count + 1.
             If iRow >= 0 Then
                 vLibrary.mListView.ModifyItem(lstDichVu, iRow, _
-                            New String() {iRow, _
+                            New String() {iRow + 1, _
                                         txtMaDV.Text.Trim, _
                                         txtTenDV.Text.Trim, _
                                         txtSoLuong.Text, _
