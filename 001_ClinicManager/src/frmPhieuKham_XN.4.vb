@@ -132,9 +132,8 @@ Partial Public Class frmPhieuKham_XN
             mSql = vSQL.SqlInsert(mSql, "GhiChu", txtGhiChu.Text, 0, 10)
             mSql = vSQL.SqlInsert(mSql, "KhauTru", txtTongKhauTru.Value, 0, 10)
             mSql = vSQL.SqlInsert(mSql, "ChietKhau", txtChietKhau.Value, 0, 10)
-            ' The insert stores SoTien from txtTongTien. The update below stores it from
-            ' txtTongTienDV.
-            mSql = vSQL.SqlInsert(mSql, "SoTien", txtTongTien.Value, 0, 10)
+            ' The insert and the update below both store SoTien from txtTongTienDV.
+            mSql = vSQL.SqlInsert(mSql, "SoTien", txtTongTienDV.Value, 0, 10)
             mSql = vSQL.SqlInsert(mSql, "TienKhac", 0, 0, 10)
             mSql = vSQL.SqlInsert(mSql, "IDUSER", vPermission.uid, 0, 10)
             mSql = vSQL.SqlInsert(mSql, "LoaiPK", LoaiPK, 0, 10)
@@ -187,7 +186,7 @@ Partial Public Class frmPhieuKham_XN
             'Lưu với dòng có trạng thái = Edit: E
             mOrg = vConvert.CString(dtgDichVu("dtOriginal", i).Value)
             ' Only rows marked "E" are written, and only their KetQua. Each row is set back to "O"
-            ' after its UPDATE runs.
+            ' after its UPDATE succeeds.
             If mOrg = "E" Then
                 ketQuaNew = dtgDichVu("dtKetQua", i).Value
                 idDetail = vConvert.CIng(dtgDichVu("dtMaPKCT", i).Value)
@@ -195,7 +194,11 @@ Partial Public Class frmPhieuKham_XN
                 ' quoted.
                 mSql = "UPDATE PhieuKhamCT SET KetQua='" & Replace(ketQuaNew, "'", "''") & "' WHERE MAPK='" & Replace(CurrentId, "'", "''") & "' AND MAPKCT=" & idDetail
                 mError = vADO.ExcuteSQL(mSql, "")
-                dtgDichVu("dtOriginal", i).Value = "O"
+                If mError = "" Then
+                    dtgDichVu("dtOriginal", i).Value = "O"
+                Else
+                    vLibrary.msg.MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(mError, ""), vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
+                End If
             End If
         Next
     End Sub
@@ -211,10 +214,12 @@ Partial Public Class frmPhieuKham_XN
             mSql = vSQL.SqlUpdate(mSql, "ChietKhau", txtChietKhau.Value, 0)
             mSql = vSQL.SqlUpdate(mSql, "TienCTV", txtTienCTV.Value, 0)
             mError = vADO.ExcuteSQL(mSql, "")
+            If mError <> "" Then vLibrary.msg.MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(mError, ""), vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
         End If
         'Cap nhat lai bac si dieu tri
         mSql = "UPDATE PHIEUKHAMCT SET MABSCD='" & Replace(txtMaCTV.SelectedValue & "", "'", "''") & "' WHERE MAPK='" & Replace(CurrentId, "'", "''") & "'"
         mError = vADO.ExcuteSQL(mSql, "")
+        If mError <> "" Then vLibrary.msg.MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(mError, ""), vLibrary.Buttons.vbOKOnly, "Thông báo", vLibrary.IconValue.vbNone, False)
     End Sub
 
     Public Sub AddToListView()
@@ -288,7 +293,7 @@ Partial Public Class frmPhieuKham_XN
         txtDonGia.Text = ""
         txtKhauTruTL.Text = ""
         txtKhauTru.Text = ""
-        txtGhiChu.Text = ""
+        txtGhiChuDV.Text = ""
         txtTiLeLuongCD.Text = ""
         txtTiLeLuongSP.Text = ""
         txtTienCD.Text = ""
