@@ -326,6 +326,7 @@ Partial Public Class frmPhieuKham_XN
         If Not KiemTraQuyenSua() Then Exit Sub
         Dim bId As String, rt As Long, rs As String
         ' Rows without a positive MAPKCT are never deleted.
+        If dtgDichVu.CurrentRow Is Nothing Then Exit Sub
         bId = vLibrary.vConvert.ToNumber(dtgDichVu.CurrentRow.Cells("dtMAPKCT").Value)
         If CDbl(bId) > 0 Then
             rt = MgBox("Bạn có đồng ý xoá dịch vụ đang chọn ra khỏi phiếu khám không?", vLibrary.Buttons.vbYesNo)
@@ -336,6 +337,8 @@ Partial Public Class frmPhieuKham_XN
                     ' The grid row is removed only when the delete returned no error text. The
                     ' total is recomputed either way.
                     dtgDichVu.Rows.Remove(dtgDichVu.CurrentRow)
+                Else
+                    MgBox("Không thể xoá được dữ liệu. Lỗi là:" & GetErrorString(rs))
                 End If
                 TinhTongTien()
             End If
