@@ -15,12 +15,12 @@ Partial Public Class frmPhieuKham_XN
             Dim Txt As String
             Txt = CString(Me.dtgDichVu.Item("dtKetQua", e.RowIndex).Value)
             If Txt.Length > 0 Then
-                ' Shorthand alone becomes bare text; with other text, it is wrapped in
-                ' parentheses. Length is rechecked after each expansion, so "bt at" gives "(Bình
+                ' Only whole words are expanded. Shorthand alone becomes bare text; with other
+                ' text, it is wrapped in parentheses. Length is rechecked after each expansion, so "bt at" gives "(Bình
                 ' thường) (Âm tính)".
-                Txt = Replace(Txt, "bt", IIf(Txt.Trim.Length > 2, "(Bình thường)", "Bình thường"))
-                Txt = Replace(Txt, "at", IIf(Txt.Trim.Length > 2, "(Âm tính)", "Âm tính"))
-                Txt = Replace(Txt, "dt", IIf(Txt.Trim.Length > 2, "(Dương tính)", "Dương tính"))
+                Txt = Regex.Replace(Txt, "\bbt\b", CStr(IIf(Txt.Trim.Length > 2, "(Bình thường)", "Bình thường")))
+                Txt = Regex.Replace(Txt, "\bat\b", CStr(IIf(Txt.Trim.Length > 2, "(Âm tính)", "Âm tính")))
+                Txt = Regex.Replace(Txt, "\bdt\b", CStr(IIf(Txt.Trim.Length > 2, "(Dương tính)", "Dương tính")))
 
                 If Txt <> CString(Me.dtgDichVu.Item("dtKetQua", e.RowIndex).Value) Then Me.dtgDichVu.Item("dtKetQua", e.RowIndex).Value = Txt
             End If
