@@ -57,7 +57,7 @@ Partial Public Class frmPhieuKham_XN1
     Sub ListDataDetail()
         Dim sSQL As String
         sSQL = "SELECT P.MADV,D.TenDV,P.SoLuong,P.DonGia,P.SoLuong * P.DonGia as ThanhTien,P.TienSP,P.KhauTru,P.MAPKCT,NV.TenNV as TenBSCD,NV1.TenNV as TenBSTH,KetQua  FROM ((PhieuKhamCT as P LEFT JOIN DichVu as D ON P.MADV=D.MADV)LEFT JOIN NhanVien as NV ON P.MaBSCD=NV.MaNV ) LEFT JOIN NhanVien as NV1 ON P.MABSTH=NV1.MANV WHERE(MAPK = " & vStrings.vSQL(CurrentId, "") & ") ORDER BY MAPKCT"
-        mListView.ViewInfo(lstDichVu, sSQL, 0, "*", "MADV", "TENDV", "SoLuong", "+DonGia", "+ThanhTien", "TenBSTH", "KetQua", "MAPKCT", "KhauTru")
+        mListView.ViewInfo(lstDichVu, sSQL, 0, "*", "MADV", "TENDV", "SoLuong", "+DonGia", "+ThanhTien", "TenBSTH", "KetQua", "MAPKCT", "KhauTru", "+TienSP")
         TinhTongTien()
     End Sub
 
@@ -92,7 +92,7 @@ Partial Public Class frmPhieuKham_XN1
             sSQL = vSQL.SqlInsert(sSQL, "GhiChu", txtGhiChu.Text, 0, 10)
             sSQL = vSQL.SqlInsert(sSQL, "KhauTru", txtTongKhauTru.Value, 0, 10)
             sSQL = vSQL.SqlInsert(sSQL, "ChietKhau", txtChietKhau.Value, 0, 10)
-            sSQL = vSQL.SqlInsert(sSQL, "SoTien", txtTongTien.Value, 0, 10)
+            sSQL = vSQL.SqlInsert(sSQL, "SoTien", txtTongTienDV.Value, 0, 10)
             sSQL = vSQL.SqlInsert(sSQL, "TienKhac", 0, 0, 10)
             ' The creating user is written only on insert, so later edits keep the original owner.
             sSQL = vSQL.SqlInsert(sSQL, "IDUSER", vPermission.uid, 0, 10)
@@ -151,11 +151,13 @@ Partial Public Class frmPhieuKham_XN1
             sSQL = vSQL.SqlUpdate(sSQL, "ChietKhau", txtChietKhau.Value, 0)
             sSQL = vSQL.SqlUpdate(sSQL, "TienCTV", txtTienCTV.Value, 0)
             ErrorString = vADO.ExcuteSQL(sSQL, "")
+            If ErrorString <> "" Then MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(ErrorString, ""), Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
         End If
         ' This runs even when mHasChange is False and sets the referring-doctor code of every
         ' service line on this ticket to the selected collaborator code.
         sSQL = "UPDATE PHIEUKHAMCT SET MABSCD='" & Replace(Convert.ToString(txtMaCTV.SelectedValue), "'", "''") & "' WHERE MAPK='" & Replace(CurrentId, "'", "''") & "'"
         ErrorString = vADO.ExcuteSQL(sSQL, "")
+        If ErrorString <> "" Then MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(ErrorString, ""), Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
     End Sub
     Sub AddToListView()
         Dim i As Integer
@@ -212,13 +214,13 @@ Partial Public Class frmPhieuKham_XN1
     End Function
     Sub TinhTongTien()
         ' Column indices must stay aligned with the column list passed to ViewInfo in
-        ' ListDataDetail: 9 is the deduction column and 5 the line total.
+        ' ListDataDetail: 9 is the deduction column, 5 the line total and 10 the product pay.
         txtTongKhauTru.Text = mListView.SummaryColumn(lstDichVu, 9)
         txtTongTienDV.Text = mListView.SummaryColumn(lstDichVu, 5)
         ' Collaborator money is summed only while a collaborator is selected; otherwise it is
         ' blanked.
         If txtMaCTV.SelectedValue <> "" Then
-            txtTienCTV.Text = mListView.SummaryColumn(lstDichVu, 7)
+            txtTienCTV.Text = mListView.SummaryColumn(lstDichVu, 10)
         Else
             txtTienCTV.Text = ""
         End If
