@@ -226,9 +226,9 @@ Partial Public Class frmPhieuKham_XN1
             ' is appended as a new row.
             i = vLibrary.mListView.FindItem(lstDichVu, CurrentDetailId, 8)
             If i >= 0 Then
-                mListView.ModifyItem(lstDichVu, i, New String() {CStr(i), Me.txtMaDV.Text.Trim, Me.txtTenDV.Text.Trim, txtSoLuong.Text, txtDonGia.Text, vConvert.FormatNumber(txtSoLuong.Value * txtDonGia.Value), txtMaBSTH.Text, txtKetQua.Text, CurrentDetailId, txtKhauTru.Value})
+                mListView.ModifyItem(lstDichVu, i, New String() {CStr(i + 1), Me.txtMaDV.Text.Trim, Me.txtTenDV.Text.Trim, txtSoLuong.Text, txtDonGia.Text, vConvert.FormatNumber(txtSoLuong.Value * txtDonGia.Value), txtMaBSTH.Text, txtKetQua.Text, CurrentDetailId, txtKhauTru.Value, txtTienSP.Value})
             Else
-                mListView.AddItem(lstDichVu, 0, New String() {CStr(lstDichVu.Items.Count + 1), Me.txtMaDV.Text.Trim, Me.txtTenDV.Text.Trim, txtSoLuong.Text, txtDonGia.Text, vConvert.FormatNumber(txtSoLuong.Value * txtDonGia.Value), txtMaBSTH.Text, txtKetQua.Text, CurrentDetailId, txtKhauTru.Value})
+                mListView.AddItem(lstDichVu, 0, New String() {CStr(lstDichVu.Items.Count + 1), Me.txtMaDV.Text.Trim, Me.txtTenDV.Text.Trim, txtSoLuong.Text, txtDonGia.Text, vConvert.FormatNumber(txtSoLuong.Value * txtDonGia.Value), txtMaBSTH.Text, txtKetQua.Text, CurrentDetailId, txtKhauTru.Value, txtTienSP.Value})
             End If
             ' After adding, Add is re-enabled for the next service; after an edit, focus returns
             ' to the list tab.
@@ -386,7 +386,7 @@ Partial Public Class frmPhieuKham_XN1
             ' With no collaborator selected the collaborator amount is cleared.
             txtTienCTV.Text = ""
         Else
-            txtTienCTV.Text = mListView.SummaryColumn(lstDichVu, 7)
+            txtTienCTV.Text = mListView.SummaryColumn(lstDichVu, 10)
         End If
     End Sub
 
