@@ -43,6 +43,7 @@ Module mGridView
                 For nCount = 1 To nTotal
                     vTemp = ""
                     sFormat = ""
+                    vArrValue(nCount) = ""
                     ' GetFormat gives the field name and sets vTemp to its format character.
                     ' An empty name leaves the cell blank.
                     sFormat = GetFormat(lstField(nCount), vTemp)
@@ -55,9 +56,10 @@ Module mGridView
                             Case "+" 'So
                                 vArrValue(nCount) = FormatNumber(rs.Rows(t).Item(sFormat))
                             Case "&" 'Luan ly
+                                Err.Clear()
                                 bBool = CBool(rs.Rows(t).Item(sFormat))
                                 ' Yes/no values are shown as "Có" or "Không", not True/False.
-                                vArrValue(nCount) = IIf(bBool, "Có", "Không")
+                                If Err.Number = 0 Then vArrValue(nCount) = IIf(bBool, "Có", "Không")
                             Case Else
                                 vArrValue(nCount) = CString(rs.Rows(t).Item(sFormat))
                         End Select
@@ -114,9 +116,8 @@ Module mGridView
         AddItem = -1
         nTotal = lstValues.Length - 1
         Try
-            dtg.Rows.Add((lstValues))
-            ' The new row's index is taken as the last row.
-            AddItem = dtg.Rows.Count - 1
+            ' The new row's index is the one returned by Rows.Add.
+            AddItem = dtg.Rows.Add((lstValues))
         Catch ex As Exception
             AddItem = -1
         End Try
