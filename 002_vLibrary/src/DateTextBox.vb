@@ -40,7 +40,7 @@ Public Class DateTextBox
 
     ''' <summary>
     ''' Reads day, month and year by fixed position. Errors are swallowed, and the result stays
-    ''' empty only if the DateSerial line fails. DateSerial rolls over out-of-range parts:
+    ''' empty if any part fails to convert or the DateSerial line fails. DateSerial rolls over out-of-range parts:
     ''' 31/02/2021 gives 3 March 2021.
     ''' </summary>
     Public Function GetDatePr(ByVal s As String) As String
@@ -51,6 +51,7 @@ Public Class DateTextBox
         i = CLng(Mid(s1, 1, 2))
         j = CLng(Mid(s1, 4, 2))
         k = CLng(Mid(s1, 7, 4))
+        If Err.Number <> 0 Then Exit Function
         GetDatePr = CStr(DateSerial(CInt(k), CInt(j), CInt(i)))
     End Function
 
@@ -155,6 +156,17 @@ Public Class DateTextBox
         ' In day and month, the next digit moves left; in the year, later digits shift left; at 2
         ' or 5 nothing changes. KeyCode is cleared for every position, so the base TextBox never
         ' deletes a slash. For example, "12/05/2024" with the caret at 6 becomes "12/05/024 ".
+        If KeyCode = System.Windows.Forms.Keys.Delete And Me.SelectionLength > 0 Then
+            KeyCode = 0
+            Dim j As Integer
+            i = Me.SelectionStart
+            s = MyBase.Text
+            For j = i + 1 To i + Me.SelectionLength
+                If j <> 3 And j <> 6 Then Mid(s, j, 1) = " "
+            Next
+            MyBase.Text = s
+            Me.SelectionStart = i
+        End If
         If KeyCode = System.Windows.Forms.Keys.Delete And Me.SelectionLength = 0 Then
             KeyCode = 0
             i = Me.SelectionStart
