@@ -66,6 +66,7 @@ Public Class cSelItem
             frmSelItem.Tbl = Cmd
             frmSelItem.ShowDialog()
             iId = frmSelItem.Id
+            frmSelItem.Dispose()
 
             If iId <> "" Then
 
