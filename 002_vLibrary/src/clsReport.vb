@@ -89,6 +89,7 @@ Public Class clsReport
                 frmCrystalViewer.CrViewer.ReportSource = crReportDocument
                 frmCrystalViewer.Text = ReportName
                 frmCrystalViewer.ShowDialog()
+                frmCrystalViewer.Dispose()
             Case 1
                 ' An empty or unset name falls back to the default printer.
                 If mPrinterName = "" Or mPrinterName = Nothing Then
@@ -143,7 +144,7 @@ Public Class clsReport
         Err.Clear()
     End Sub
 
-    Public Function GetFolmulas(ByVal reportdocument As CrystalDecisions.CrystalReports.Engine.ReportDocument, ByVal FmName As String, Optional ByVal mError As String = "") As String
+    Public Function GetFolmulas(ByVal reportdocument As CrystalDecisions.CrystalReports.Engine.ReportDocument, ByVal FmName As String, Optional ByRef mError As String = "") As String
         Dim rfFm As CrystalDecisions.CrystalReports.Engine.FormulaFieldDefinitions
         Try
             rfFm = reportdocument.DataDefinition.FormulaFields
