@@ -117,7 +117,7 @@ Partial Public Class frmConnection
         Me.lblPassword.Name = "lblPassword"
         Me.lblPassword.Size = New System.Drawing.Size(95, 18)
         Me.lblPassword.TabIndex = 7
-        Me.lblPassword.Text = "Tên đăng nhập"
+        Me.lblPassword.Text = "Mật khẩu"
         '
         'btnConnect
         '
