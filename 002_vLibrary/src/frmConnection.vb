@@ -22,7 +22,7 @@ Partial Public Class frmConnection
         Dim DBQ As String = txtDBQ.Text
         Dim UID As String = txtUID.Text
         Dim PWD As String = txtPwd.Text
-        OledbString = "Data Source=" & Server & ";Initial Catalog=" & DBQ _
+        OledbString = "Provider=SQLOLEDB;Data Source=" & Server & ";Initial Catalog=" & DBQ _
             & ";Integrated Security=False;UID=" & UID & ";PWD=" & PWD & ";"
         Dim BConn As System.Data.Common.DbConnection
         Try
