@@ -94,7 +94,11 @@ Partial Friend Class frmGroup
             If GroupID <> "" And GroupID.ToUpper <> txtGroupID.Text.ToUpper Then
                 SQLError = UpdateMembers(GroupID, txtGroupID.Text)
             End If
-            msg.MgBox("Dữ liệu đã được ghi.", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
+            If SQLError <> "" Then
+                msg.MgBox(SQLError, Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
+            Else
+                msg.MgBox("Dữ liệu đã được ghi.", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
+            End If
         End If
         Return SQLError
     End Function
@@ -151,6 +155,7 @@ Partial Friend Class frmGroup
         myForm.imgUser = imgUser
 
         myForm.ShowDialog()
+        myForm.Dispose()
         ' The list is reloaded after the dialog closes, so members added there are shown.
         lstUsers.Items.Clear()
         mUsers.ReadUsers(lstUsers, "GroupId=" & vStrings.vSQL(GroupID, ""))
