@@ -169,7 +169,7 @@ Friend Class frmPermission
     Private Sub trTask_AfterCheck(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles trTask.AfterCheck
 
         If e.Node.GetNodeCount(True) = 0 Then
-            If e.Node.Tag <> "" Then
+            If e.Node.Tag <> "" AndAlso mNotes(e.Node.Tag) IsNot e.Node Then
                 ' Only leaf nodes with a non-empty Tag are mirrored into mTasks, looked up by
                 ' TaskKey.
                 mTasks.Items(e.Node.Tag).Value = e.Node.Checked
