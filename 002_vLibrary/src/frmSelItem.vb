@@ -79,10 +79,10 @@ Public Class frmSelItem
         Id = lv1.Value
         TextID = lv1.Text
         StateUnl = False
-        TxtSelH.Text = Flter
         If lv1.ListCount > 0 Then
             lv1.ListIndex = 0
         End If
+        TxtSelH.Text = Flter
         lv1IP.Focus()
         Err.Clear()
     End Sub
