@@ -116,11 +116,11 @@ Public Module mListView
                                 ' number.
                                 NewItem.SubItems.Add(CStr(i + 1))
                             Case "#"
-                                NewItem.SubItems.Add(FormatDate(tblInfo.Rows(i)(vField)))
+                                NewItem.SubItems.Add(If(IsDBNull(tblInfo.Rows(i)(vField)), "", FormatDate(tblInfo.Rows(i)(vField))))
                             Case "+"
-                                NewItem.SubItems.Add(FormatNumber(tblInfo.Rows(i)(vField)))
+                                NewItem.SubItems.Add(If(IsDBNull(tblInfo.Rows(i)(vField)), "", FormatNumber(tblInfo.Rows(i)(vField))))
                             Case "&"
-                                Ok = CBool(tblInfo.Rows(i)(vField))
+                                Ok = Not IsDBNull(tblInfo.Rows(i)(vField)) AndAlso CBool(tblInfo.Rows(i)(vField))
                                 NewItem.SubItems.Add(IIf(Ok = True, "Có", "Không"))
                             Case Else
                                 NewItem.SubItems.Add(CString(tblInfo.Rows(i)(vField)))
