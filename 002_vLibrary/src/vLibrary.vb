@@ -12,7 +12,8 @@ Public Class vFormCollection
             Return CType(mForms.Item(index), Form)
         End Get
         Set(ByVal Value As Form)
-            Items(index) = Value
+            mForms.Add(Value, , index)
+            mForms.Remove(index + 1)
         End Set
     End Property
 
@@ -21,7 +22,8 @@ Public Class vFormCollection
             Return CType(mForms.Item(key), Form)
         End Get
         Set(ByVal Value As Form)
-            Items(key) = Value
+            mForms.Remove(key)
+            mForms.Add(Value, key)
         End Set
     End Property
 
@@ -81,7 +83,7 @@ Public Class vForms
             Dim i As Integer
             For i = 0 To cntFrm.Length - 1
                 If cntFrm(i).Name = frm.Name And _
-                    (cntFrm(i).Handle.ToString = frm.Handle.ToString Or frm.Text = text) Then
+                    (cntFrm(i).Handle.ToString = frm.Handle.ToString Or cntFrm(i).Text = text) Then
                     lFind = i
                     Exit For
                 End If
