@@ -83,7 +83,8 @@ Public Class vSQL
         Dim i As Long
         Dim St, SL As String
         St = "" : SL = Sql
-        i = InStr(UCase(SL), "SET")
+        Dim m As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(SL, "\bSET\b", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+        If m.Success Then i = m.Index + 1 Else i = 0
         If i > 0 Then St = Left(SL, i + 3) & fName & "=" & VtoSql(Val, 10, VlNull) & "," & Right(SL, Len(SL) - i - 3)
         SL = St
         Return SL
@@ -104,7 +105,12 @@ Public Class vSQL
             If k = 0 Then k = InStr(UCase(Sql), "UNION ")
             If k > 0 Then
                 If i > 0 Then
-                    SL = InsertSt(SL, " (" & Pre & ")" & StrSearch, i + 5)
+                    k = InStr(CInt(i), UCase(SL), "GROUP ")
+                    If k = 0 Then k = InStr(CInt(i), UCase(SL), "ORDER ")
+                    If k = 0 Then k = InStr(CInt(i), UCase(SL), "UNION ")
+                    If k = 0 Then k = Len(SL) + 1
+                    SL = InsertSt(SL, ")", k - 1)
+                    SL = InsertSt(SL, " (" & Pre & ")" & StrSearch & "(", i + 5)
                 Else 'no where yet: insert before group by, order by, union
                     SL = InsertSt(SL, " Where (" & Pre & ") ", k - 1)
                 End If
@@ -257,7 +263,11 @@ Public Class vSQL
             If k = 0 Then k = InStr(UCase(Sql), "UNION")
             If k > 0 Then
                 If i > 0 Then
-                    St = InsertSt(St, " (" & Pre & ") And ", i + 5)
+                    k = InStr(CInt(i), UCase(St), "ORDER")
+                    If k = 0 Then k = InStr(CInt(i), UCase(St), "UNION")
+                    If k = 0 Then k = Len(St) + 1
+                    St = InsertSt(St, ")", k - 1)
+                    St = InsertSt(St, " (" & Pre & ") And (", i + 5)
                 Else 'no having yet: insert before order by, union
                     St = InsertSt(St, " Having (" & Pre & ") ", k - 1)
                 End If
