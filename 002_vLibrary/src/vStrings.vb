@@ -37,13 +37,13 @@ Public Class vStrings
         While p > 0
             noMark = True
             If CpAlias > 0 Then
-                If CheckKT(tmp, p - 1) <> "" Then tmp = Left(tmp, p - 1) + stRep + Right(tmp, Len(tmp) - p - Len(stFind) + 1)
+                If CheckKT(tmp, p - 1) <> "" Then tmp = Left(tmp, p - 1) + stRep + Right(tmp, Len(tmp) - p - Len(stFind) + 1) Else noMark = False
             Else
                 If mNextChar <> "" Then If UCase(Mid1(tmp, p + Len(stFind))) = mNextChar Then noMark = False
                 If mPreChar <> "" Then If UCase(Mid1(tmp, p - 1)) = mPreChar Then noMark = False
                 If noMark Then tmp = Left(tmp, p - 1) + stRep + Right(tmp, Len(tmp) - p - Len(stFind) + 1)
             End If
-            If Compare > 0 Then p = InStr(p + Len(stRep), tmp, stFind) Else p = InStr(p + Len(stRep), UCase(tmp), UCase(stFind))
+            If Compare > 0 Then p = InStr(p + IIf(noMark Or Len(stRep) > 0, Len(stRep), 1), tmp, stFind) Else p = InStr(p + IIf(noMark Or Len(stRep) > 0, Len(stRep), 1), UCase(tmp), UCase(stFind))
         End While
         ReplaceStr = tmp
     End Function
