@@ -179,7 +179,7 @@ Partial Public Class frmPhieuKham1
             mField = vSQL.SqlInsert(mField, "GhiChu", txtGhiChu.Text, 0)
             mField = vSQL.SqlInsert(mField, "KhauTru", txtTongKhauTru.Value)
             mField = vSQL.SqlInsert(mField, "ChietKhau", txtChietKhau.Value)
-            mField = vSQL.SqlInsert(mField, "SoTien", txtTongTien.Value)
+            mField = vSQL.SqlInsert(mField, "SoTien", txtTongTienDV.Value)
             mField = vSQL.SqlInsert(mField, "TienKhac", 0)
             mField = vSQL.SqlInsert(mField, "IDUSER", vPermission.uid)
             mField = vSQL.SqlInsert(mField, "LoaiPK", LoaiPK)
@@ -233,6 +233,7 @@ Partial Public Class frmPhieuKham1
         mField = vSQL.SqlUpdate(mField, "KhauTru", txtTongKhauTru.Value)
         mField = vSQL.SqlUpdate(mField, "ChietKhau", txtChietKhau.Value)
         sql = vADO.ExcuteSQL(mField)
+        If sql <> "" Then MgBox("Không thể lưu được dữ liệu. Lỗi là:" & vADO.GetErrorString(sql))
     End Sub
 
     Sub AddToListView()
