@@ -35,7 +35,7 @@ Partial Public Class frmPhieuKham1
         cMABN.gSql = "SELECT MABN,TenBN FROM BenhNhan WHERE MABN "
         ' Name and phone are joined with a space, so typed text can match either part of one
         ' patient.
-        cMABN.iSql = "SELECT MABN,TenBN+ ' (' + DienThoai + ')' FROM BenhNhan WHERE TenBN + ' ' + DienThoai "
+        cMABN.iSql = "SELECT MABN,TenBN+ ' (' + IIF(IsNull(DienThoai),'',DienThoai) + ')' FROM BenhNhan WHERE TenBN + ' ' + IIF(IsNull(DienThoai),'',DienThoai) "
         cMABN.PreFix = "*"
         cMABN.KeyEnter = vConvert.CIng(Keys.F4)
 

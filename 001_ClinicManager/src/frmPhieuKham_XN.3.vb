@@ -32,7 +32,7 @@ Partial Public Class frmPhieuKham_XN
         cMABN.gSql = "SELECT MABN,TenBN FROM BenhNhan WHERE MABN "
         ' Matching runs on the name and phone joined by a space, so typing either part finds the
         ' patient, and the phone is shown in brackets.
-        cMABN.iSql = "SELECT MABN,TenBN+ ' (' + DienThoai + ')' FROM BenhNhan WHERE TenBN + ' ' + DienThoai "
+        cMABN.iSql = "SELECT MABN,TenBN+ ' (' + IIF(IsNull(DienThoai),'',DienThoai) + ')' FROM BenhNhan WHERE TenBN + ' ' + IIF(IsNull(DienThoai),'',DienThoai) "
         cMABN.PreFix = "*"
         cMABN.KeyEnter = vConvert.CIng(Keys.F4)
 

@@ -40,7 +40,7 @@ Partial Public Class frmPhieuKham_XN1
         cMABN.gSql = "SELECT MABN,TenBN FROM BenhNhan WHERE MABN "
         ' Patients are searched by name and phone together, and the phone is shown in brackets so
         ' patients with the same name can be told apart.
-        cMABN.iSql = "SELECT MABN,TenBN+ ' (' + DienThoai + ')' FROM BenhNhan WHERE TenBN + ' ' + DienThoai "
+        cMABN.iSql = "SELECT MABN,TenBN+ ' (' + IIF(IsNull(DienThoai),'',DienThoai) + ')' FROM BenhNhan WHERE TenBN + ' ' + IIF(IsNull(DienThoai),'',DienThoai) "
         cMABN.PreFix = "*"
         cMABN.KeyEnter = CIng(Keys.F4)
 
