@@ -61,6 +61,7 @@ Public Class CatalogueTests
             f.txtTenDM.Text = "Bảo vệ"
             Click(f, "btnSave_Click")
             Pick(f.lstLoaiDM, "B")
+            Click(f, "btnNew_Click")
             Click(f, "btnDelete_Click")
         End Using
         Assert.Equal(1, Count("Select Count(*) From ChucVu Where MaChucVu='BS'"))
@@ -104,6 +105,7 @@ Public Class CatalogueTests
             f.txtTenNV.Text = "Nguyễn Văn B"
             Click(f, "btnSave_Click")
             Assert.Equal("Nguyễn Văn B|BS|KB", Scalar("Select TenNV+'|'+MaChucVu+'|'+MaKhoa From NhanVien Where MaNV='BS01'"))
+            Click(f, "btnNew_Click")
             Click(f, "btnDelete_Click")
             Assert.Empty(d.Messages.Where(Function(m) Not m.StartsWith("Bạn có đồng ý xoá")))
         End Using
@@ -123,6 +125,7 @@ Public Class CatalogueTests
             f.txtTenLoaiDV.Text = "Nội soi dạ dày"
             Click(f, "btnSave_Click")
             Assert.Equal("Nội soi dạ dày", Scalar("Select TenLoaiDV From LoaiDV Where MaLoaiDV='NS'"))
+            Click(f, "btnNew_Click")
             Click(f, "btnDelete_Click")
             Assert.DoesNotContain("NS", Codes(f.lstLoaiDV))
             Assert.Single(d.Messages)

@@ -117,6 +117,12 @@ Public Class ReceiptPatientTests
                                         Dim b = CType(f, ClinicManager.frmBenhNhan)
                                         b.txtTenBN.Text = "Trần Thị B"
                                         b.txtTuoi.Text = "40"
+                                        b.tbcDetail.SelectedIndex = 1
+                                        b.txtID.Text = "1"
+                                        Using New Dialogs()
+                                            Click(b, "btnEdit_Click")
+                                        End Using
+                                        b.tbcDetail.SelectedIndex = 0
                                         Click(b, "btnSave_Click")
                                         Click(b, "btnAdd_Click")
                                         b.txtNgayKhamKT.Text = "20/05/2030"
@@ -130,6 +136,7 @@ Public Class ReceiptPatientTests
         Assert.Equal("Trần Thị B", l.lstBenhNhan.Items(0).SubItems(1).Text)
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM BenhNhan WHERE TenBN='Trần Thị B' AND MaBN='" & code & "'")))
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM BenhNhanCT WHERE LyDoKham='Tái khám' AND ID=1 AND MaBN='" & code & "'")))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM BenhNhanCT")))
     End Sub
 
     <Fact> Public Sub PatientWithoutNameIsRefused()

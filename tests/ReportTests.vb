@@ -92,6 +92,7 @@ Public Class ReportTests
 
     <Fact> Public Sub ChiTietDVListsServicesWithTotalAndReport()
         Dim f = Open(Of ClinicManager.frmBCChiTietDV)("mnuSoCTDV_Click")
+        Assert.Equal(300000.0, Col(Preview(f, "btnPrint_Click"), "SoTien").Sum(Function(x) CDbl(x)))
         Click(f, "btnView_Click")
         Assert.Equal(4, f.lstDichVu.Items.Count)
         Assert.Equal("Tổng tiền", f.lstDichVu.Items(3).SubItems(2).Text)

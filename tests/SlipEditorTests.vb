@@ -115,6 +115,7 @@ Public Class SlipEditorTests
         Modal(Of frmPhieuKham_XN)(Sub() Toolbar("PhieuKhamXN"),
             Sub(f)
                 f.txtHoTen.Text = "Trần Thị B"
+                f.txtGhiChu.Text = "Nhịn ăn"
                 Click(f, "btnSave_Click")
                 AddService(f, "SA", 2, 10000)
                 Modal(Of frmDichVuLC1)(Sub() Click(f, "btnSelDichVu_Click"),
@@ -135,7 +136,7 @@ Public Class SlipEditorTests
         ds.lstPhieuKham.Items(0).Selected = True
         Modal(Of frmPhieuKham_XN)(Sub() Click(ds, "btnEdit_Click"),
             Sub(f)
-                Assert.Equal("Trần Thị B", f.txtHoTen.Text)
+                Assert.Equal({"Trần Thị B", "Nhịn ăn"}, {f.txtHoTen.Text, f.txtGhiChu.Text})
                 Assert.Equal({"SA", "XN"}, f.dtgDichVu.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToArray())
                 Assert.Equal(250000, f.txtTongTienDV.Value)
                 Assert.Equal(215000, f.txtTongTien.Value)
@@ -170,6 +171,7 @@ Public Class SlipEditorTests
             Sub(f)
                 f.txtHoTen.Text = "Trần Thị B"
                 Click(f, "btnSave_Click")
+                Click(f, "btnDelete_Click")
                 Pick(f, "SA XN")
                 TypeResult(f.dtgDichVu, 0, "bt")
                 TypeResult(f.dtgDichVu, 1, "bt at")
