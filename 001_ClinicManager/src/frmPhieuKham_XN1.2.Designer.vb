@@ -48,7 +48,7 @@ Partial Class frmPhieuKham_XN1
     Friend WithEvents clDonGia As System.Windows.Forms.ColumnHeader
     Friend WithEvents clSoTien As System.Windows.Forms.ColumnHeader
     Friend WithEvents clMaBSTH As System.Windows.Forms.ColumnHeader
-    Friend WithEvents clTienSP As System.Windows.Forms.ColumnHeader
+    Friend WithEvents clKetQua As System.Windows.Forms.ColumnHeader
     Friend WithEvents clMaPKCTID As System.Windows.Forms.ColumnHeader
     Friend WithEvents txtSoLuong As vLibrary.NumberTextBox
     Friend WithEvents lblSoLuong As System.Windows.Forms.Label

@@ -111,8 +111,8 @@ Partial Public Class frmPhieuKham_XN1
             sSQL = vSQL.SqlUpdate(sSQL, "HinhThucDT", txtHinhThucDT.SelectedIndex, 0)
             sSQL = vSQL.SqlUpdate(sSQL, "TrangThai", txtTrangThai.SelectedIndex, 0)
             sSQL = vSQL.SqlUpdate(sSQL, "NgayKT", txtNgayKT.Text, 1)
-            ' An update always sets the follow-up date to today, ignoring txtNgayTD; only an
-            ' insert stores the entered value.
+            ' An update always sets the change date (NgayTD) to today, ignoring txtNgayTD; only an
+            ' insert stores the shown value.
             sSQL = vSQL.SqlUpdate(sSQL, "NgayTD", Today.Date.ToString, 1)
             sSQL = vSQL.SqlUpdate(sSQL, "GhiChu", txtGhiChu.Text, 0)
 

@@ -19,7 +19,7 @@ Partial Class frmPhieuKham_XN1
         Me.clDonGia = New System.Windows.Forms.ColumnHeader
         Me.clSoTien = New System.Windows.Forms.ColumnHeader
         Me.clMaBSTH = New System.Windows.Forms.ColumnHeader
-        Me.clTienSP = New System.Windows.Forms.ColumnHeader
+        Me.clKetQua = New System.Windows.Forms.ColumnHeader
         Me.clMaPKCTID = New System.Windows.Forms.ColumnHeader
         Me.clGiamTru = New System.Windows.Forms.ColumnHeader
         Me.pDetail = New System.Windows.Forms.TabPage
@@ -167,7 +167,7 @@ Partial Class frmPhieuKham_XN1
         '
         'lstDichVu
         '
-        Me.lstDichVu.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.clSoTT, Me.clMaDV, Me.clTenDV, Me.clSoLuong, Me.clDonGia, Me.clSoTien, Me.clMaBSTH, Me.clTienSP, Me.clMaPKCTID, Me.clGiamTru})
+        Me.lstDichVu.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.clSoTT, Me.clMaDV, Me.clTenDV, Me.clSoLuong, Me.clDonGia, Me.clSoTien, Me.clMaBSTH, Me.clKetQua, Me.clMaPKCTID, Me.clGiamTru})
         Me.lstDichVu.Dock = System.Windows.Forms.DockStyle.Fill
         Me.lstDichVu.FullRowSelect = True
         Me.lstDichVu.GridLines = True
@@ -217,10 +217,10 @@ Partial Class frmPhieuKham_XN1
         Me.clMaBSTH.Text = "BS Thực hiện"
         Me.clMaBSTH.Width = 124
         '
-        'clTienSP
+        'clKetQua
         '
-        Me.clTienSP.Text = "Kết quả"
-        Me.clTienSP.Width = 112
+        Me.clKetQua.Text = "Kết quả"
+        Me.clKetQua.Width = 112
         '
         'clMaPKCTID
         '
