@@ -101,7 +101,7 @@ Public Class frmLoaiDV
             Dim Ret As Long
             Ret = MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", Buttons.vbYesNo)
             Select Case Ret
-                Case 6 'msgyes
+                Case vbYes
                     btnSave_Click(sender, e)
             End Select
         End If
@@ -160,7 +160,7 @@ Public Class frmLoaiDV
             Dim Ret As Long
             Ret = MgBox("Bạn có muốn ghi lại dữ liệu vừa nhập không?", Buttons.vbYesNo)
             Select Case Ret
-                Case 6 'msgYes
+                Case vbYes
                     btnSave_Click(sender, e)
             End Select
         End If
@@ -221,7 +221,7 @@ Public Class frmLoaiDV
         Dim errstring As String
         Ret = MgBox("Bạn có đồng ý xoá bản ghi đang chọn không", Buttons.vbYesNo)
         Select Case Ret
-            Case 6 'MsgYes
+            Case vbYes
                 ' Deletes by the selected row's code.
                 errstring = Me.DeleteItem(lstLoaiDV.SelectedItems(0).Text)
                 If errstring = "" Then

@@ -85,7 +85,7 @@ Partial Public Class frmPhieuKham
         If Not btnNew.Enabled And CurrentId = "" And ValidControl(False) Then
             Mg = msg.MgBox("Bạn có ghi lại dữ liệu vừa nhập không?", Buttons.vbYesNo, icon:=0)
             ' 6 is the Yes result.
-            If Mg = 6 Then      'Chọn Yes
+            If Mg = vbYes Then
                 btnSave_Click(sender, e)
             End If
         End If
@@ -216,7 +216,7 @@ Partial Public Class frmPhieuKham
                 If ValidDetailControl(False, True) Then
                     Dim Mg As Long
                     Mg = msg.MgBox("Bạn có ghi lại dịch vụ vừa nhập không. Nếu có hãy nhấn nút Ghi", Buttons.vbYesNo, icon:=0)
-                    If Mg = 6 Then      'Chọn Yes
+                    If Mg = vbYes Then
                         tblDichVu.SelectedIndex = 1
                         Exit Sub
                     End If
@@ -309,7 +309,7 @@ Partial Public Class frmPhieuKham
             ' This local hides the field, so deleting never changes the field's value.
             Dim CurrentDetailId As String
             Mg = msg.MgBox("Bạn có đồng ý xoá dịch vụ đang chọn ra khỏi phiếu khám không?", Buttons.vbYesNo, icon:=0)
-            If Mg <> 6 Then Exit Sub
+            If Mg <> vbYes Then Exit Sub
             CurrentDetailId = vLibrary.vConvert.ToNumber((lstDichVu.SelectedItems(0).SubItems(8)).Text)
             ' Rows with an id of zero or an unreadable id are not deleted.
             If CurrentDetailId > 0 Then

@@ -52,7 +52,7 @@ Public Class clsUsers
             aStr = ExcuteSQL(tStr, "")
         End If
         If aStr <> "" Then
-            MgBox(aStr & " nên không thể xoá", vbCritical, "Thông báo", 0, False)
+            MgBox(aStr & " nên không thể xoá", vbCritical, "Thông báo", IconValue.vbNone, False)
         End If
 
         DeleteUser = aStr
@@ -69,7 +69,7 @@ Public Class clsUsers
         End If
 
         If aStr <> "" Then
-            MgBox(aStr & " nên không thể xoá.", vbCritical, "Thông báo", 0, False)
+            MgBox(aStr & " nên không thể xoá.", vbCritical, "Thông báo", IconValue.vbNone, False)
         End If
         DeleteGroup = aStr
 

@@ -49,7 +49,7 @@ Partial Friend Class frmChgGroup
             aStr = ExcuteSQL(tStr, "")
         End If
         If aStr <> "" Then
-            MgBox("Không thể thay đổi được nhóm. Lỗi là:" & aStr, vbOKOnly, "Thông báo", 0, False)
+            MgBox("Không thể thay đổi được nhóm. Lỗi là:" & aStr, vbOKOnly, "Thông báo", IconValue.vbNone, False)
         End If
 
         UpdateChgGroup = aStr
@@ -72,7 +72,7 @@ Partial Friend Class frmChgGroup
         ' A CurrentValue of Unchecked means the box is being ticked. Built-in users can never be
         ' ticked, so they can't be moved; unticking is still allowed.
         If (mUsers.CheckObjectBuitIn(UserId, "USER") <> "") And e.CurrentValue = System.Windows.Forms.CheckState.Unchecked Then
-            MgBox("Không được thay đổi nhóm cho thành viên xây dựng sẵn", vbOKOnly, "Thông báo", 0, False)
+            MgBox("Không được thay đổi nhóm cho thành viên xây dựng sẵn", vbOKOnly, "Thông báo", IconValue.vbNone, False)
             e.NewValue = System.Windows.Forms.CheckState.Unchecked
         End If
     End Sub
@@ -84,10 +84,10 @@ Partial Friend Class frmChgGroup
         tSource = IIf(UCase(sender.name) = "CMDADDMEMBER", lstUsers, lstMembers)
         tTarget = IIf(UCase(sender.name) = "CMDADDMEMBER", lstMembers, lstUsers)
         If tSource.CheckedItems.Count = 0 Then
-            MgBox("Bạn chưa chọn các thành viên.", vbOKOnly, "Thông báo", 0, False)
+            MgBox("Bạn chưa chọn các thành viên.", vbOKOnly, "Thông báo", IconValue.vbNone, False)
             Exit Sub
         End If
-        ans = MgBox("Bạn có đồng ý thay đổi nhóm cho các thành viên được chọn không?", vbYesNo, "Thông báo", 0, False)
+        ans = MgBox("Bạn có đồng ý thay đổi nhóm cho các thành viên được chọn không?", vbYesNo, "Thông báo", IconValue.vbNone, False)
         If ans <> vbYes Then Exit Sub
 
         ' Moves happen only in the lists; nothing is written until OK.
@@ -97,7 +97,7 @@ Partial Friend Class frmChgGroup
 
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         Dim ans As Long, aStr As String
-        ans = MgBox("Bạn có đồng ý thay đổi nhóm cho các thành viên không?. Nếu thay đổi các thành viên này sẽ bị thay đổi quyền hạn", vbYesNo, "Cảnh báo", 0, False)
+        ans = MgBox("Bạn có đồng ý thay đổi nhóm cho các thành viên không?. Nếu thay đổi các thành viên này sẽ bị thay đổi quyền hạn", vbYesNo, "Cảnh báo", IconValue.vbNone, False)
         If ans <> vbYes Then Exit Sub
 
 
@@ -105,7 +105,7 @@ Partial Friend Class frmChgGroup
         ' On failure the form stays open and cmdOK stays enabled, so the user can retry.
         If aStr = "" Then
             cmdOK.Enabled = False
-            MgBox("Các thành viên đã được thay đổi nhóm", vbOKOnly, "Thông báo", 0, False)
+            MgBox("Các thành viên đã được thay đổi nhóm", vbOKOnly, "Thông báo", IconValue.vbNone, False)
             Me.Close()
         End If
     End Sub
@@ -115,7 +115,7 @@ Partial Friend Class frmChgGroup
         ' An enabled cmdOK means moves were made but not saved, so the user is offered a save on
         ' close.
         If cmdOK.Enabled = True Then
-            ans = MgBox("Bạn có ghi lại sự thay đổi các thành viên không?", vbYesNo, "Thông báo", 0, False)
+            ans = MgBox("Bạn có ghi lại sự thay đổi các thành viên không?", vbYesNo, "Thông báo", IconValue.vbNone, False)
             If ans = vbYes Then
                 cmdOK_Click(cmdOK, e)
             End If

@@ -28,14 +28,14 @@ Partial Public Class frmConnection
         Try
             BConn = OpenConnection(OledbString)
         Catch oe As Exception
-            MgBox("Không thể mở được cơ sở dữ liệu. Hãy khai báo lại các thông tin về CSDL", Buttons.vbOKOnly, "Thông báo", 0, False)
+            MgBox("Không thể mở được cơ sở dữ liệu. Hãy khai báo lại các thông tin về CSDL", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
             Exit Sub
         End Try
-        MgBox("Cơ sở dữ liệu đã được mở thành công", Buttons.vbOKOnly, "Thông báo", 0, False)
+        MgBox("Cơ sở dữ liệu đã được mở thành công", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
         BConn.Close()
         ' OK is returned whenever the connection opened, whether or not the string is saved.
         Me.DialogResult = Windows.Forms.DialogResult.OK
-        If MgBox("Bạn có muốn lưu lại thông tin về kết nối CSDL không", Buttons.vbYesNo, "Thông báo", 0, False) = MsgBoxResult.Yes Then
+        If MgBox("Bạn có muốn lưu lại thông tin về kết nối CSDL không", Buttons.vbYesNo, "Thông báo", IconValue.vbNone, False) = MsgBoxResult.Yes Then
             ' The saved string includes PWD. Load reads Data Source, Initial Catalog, UID and PWD
             ' back from it, so those key names must match.
             SaveAppSetting("ConnectionString", OledbString)

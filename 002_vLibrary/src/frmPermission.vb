@@ -134,7 +134,7 @@ Friend Class frmPermission
             ' A failed group does not stop the loop. The other groups are still written and a
             ' non-empty result is returned.
             If r <> "" Then
-                msg.MgBox(r, Buttons.vbOKOnly, "Thông báo", 0, False)
+                msg.MgBox(r, Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
                 RetVal = "Không thể ghi được dữ liệu"
             End If
         Next
@@ -183,6 +183,6 @@ Friend Class frmPermission
 
     Private Sub cmdWrite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdWrite.Click
         Dim r As String = WriteData()
-        If r = "" Then msg.MgBox("Dữ liệu đã được ghi", Buttons.vbOKOnly, "Thông báo", 0, False)
+        If r = "" Then msg.MgBox("Dữ liệu đã được ghi", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
     End Sub
 End Class

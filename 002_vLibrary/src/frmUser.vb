@@ -61,7 +61,7 @@ Friend Class frmUser
             strErr = "Mật khẩu và khẳng định lại mật khẩu chưa khớp"
             txtPassword.Focus()
         End If
-        If strErr <> "" Then MgBox(strErr, Buttons.vbOKOnly, "Thông báo", 0, False)
+        If strErr <> "" Then MgBox(strErr, Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
         Return strErr
     End Function
     'Ghi du lieu
@@ -75,7 +75,7 @@ Friend Class frmUser
         Catch ex As Exception
             strID = "Không thể ghi được thông tin NSD vào CSDL. Lỗi là:" & ex.Message.ToString
         End Try
-        If strID <> "" Then MgBox(strID, Buttons.vbOKOnly, "Thông báo", 0, False) Else MgBox("Dữ liệu đã được ghi.", Buttons.vbOKOnly, "Thông báo", 0, False)
+        If strID <> "" Then MgBox(strID, Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False) Else MgBox("Dữ liệu đã được ghi.", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
         Return strID
     End Function
     Private Sub frmUser_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
