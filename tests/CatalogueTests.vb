@@ -217,6 +217,21 @@ Public Class CatalogueTests
         Assert.Equal("Gói khám 2", Scalar("Select TenNhomCV From NhomCV Where MaNhomCV='G1'"))
         Assert.Equal("XN01", Scalar("Select MaDV From NhomCV_CT Where MaNhomCV='G1'"))
         Assert.Equal(1, Count("Select Count(*) From NhomCV_CT"))
+        ' A row ticked and saved is stored once, however often the group is saved again; the empty
+        ' entry, picked in a window opened again, keeps the ticks of the group still in the box
+        Using d As New Dialogs(DialogResult.OK)
+            f.lstDichVu.Items.Cast(Of ListViewItem).First(Function(x) x.Text = "SA01").Checked = True
+            Click(f, "btnOK_Click")
+            Click(f, "btnOK_Click")
+            f.Close()
+            f = Open(Of ClinicManager.frmNhomCV)("mnuNhomCV_Click")
+            f.cboTenNhomCV.SelectedValue = "G1"
+            f.cboTenNhomCV.SelectedValue = ""
+            Assert.True(f.lstDichVu.Items.Cast(Of ListViewItem).All(Function(x) x.Checked))
+            Click(f, "btnOK_Click")
+            Assert.All(d.Messages, Sub(m) Assert.Equal("Dữ liệu đã được ghi thành công", m))
+        End Using
+        Assert.Equal(2, Count("Select Count(*) From NhomCV_CT Where MaNhomCV='G1'"))
     End Sub
 
     <Fact> Public Sub ReferralRatesSavedFromGridAndOnClosing()
@@ -268,10 +283,10 @@ Public Class CatalogueTests
             Assert.Empty(d.Messages)
         End Using
         Assert.Equal({"XN01", "Xét nghiệm máu", "7,5"}, f.lstDichVu.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Take(3).Select(Function(x) x.Text).ToArray())
-        ' The second save updates the new rate (and, as every edit does, dates it today)
+        ' The second save updates the new rate and keeps its typed date
         Assert.Equal(7.5, Scalar("Select TiLe From TiLeLuongSP Where MaDV='XN01'"))
         Click(f, "btnView_Click")
-        Assert.Equal("XN01_" & Today.ToString("dd/MM/yyyy"), f.lstDichVu.Items(0).SubItems(5).Text)
+        Assert.Equal("XN01_05/01/2020", f.lstDichVu.Items(0).SubItems(5).Text)
         Assert.Equal("Xét nghiệm máu", f.lstDichVu.Items(0).SubItems(1).Text)
         Using d As New Dialogs(DialogResult.Yes, Sub(x) FillRate(x, "", "7"))
             Click(f, "btnEdit_Click")

@@ -15,10 +15,12 @@ Public Class ReceiptPatientTests
     End Sub
 
     <Fact> Public Sub ReceiptIsSavedListedFoundPrintedAndDeleted()
+        Exec("INSERT INTO NhanVien (MaNV, TenNV) VALUES ('NV1', 'Thu ngân')")
         Dim l = Child(Of ClinicManager.frmDSPhieuThu)("mnuPhieuThu_Click")
         Dim printed As New IO.StringWriter, old = Console.Out
         Using New Dialogs(OnDialog:=Sub(f)
                                         Dim p = CType(f, ClinicManager.frmPhieuThu)
+                                        p.txtMaNV.SelectedValue = "NV1"
                                         FillReceipt(p, "150000")
                                         Click(p, "btnSave_Click")
                                         Console.SetOut(printed)
@@ -33,6 +35,15 @@ Public Class ReceiptPatientTests
         Assert.Contains("PHIEUTHU.RPT", printed.ToString())
         Click(l, "btnView_Click")
         Assert.Equal("001", l.lstPhieuKham.Items(0).Text)
+        ' Reopened and saved again, the voucher keeps its customer name
+        l.lstPhieuKham.Items(0).Selected = True
+        Using New Dialogs(OnDialog:=Sub(f)
+                                        Click(f, "btnSave_Click")
+                                        f.Close()
+                                    End Sub)
+            Click(l, "btnEdit_Click")
+        End Using
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM PhieuThu WHERE MaNV='NV1' AND TenKH='Nguyễn Văn A'")))
         Using d As New Dialogs(DialogResult.OK)
             For Each s In {"001", "văn a"}
                 l.lstPhieuKham.SelectedItems.Clear()

@@ -68,6 +68,11 @@ Public Class UserTests
         End Using
         Assert.Equal("NSD:", Main.stUser.Text)
         Assert.Equal({"mnuDangNhap", "mnuOpenDatabase", "mnuKetThuc"}, EnabledItems())
+        ' The previous user's detail rights go with him: the toolbar's new slip is refused
+        Using d As New Dialogs(DialogResult.OK, Sub(f) f.Close())
+            CallOn(Main, "ToolbarMain_ItemClicked", Main.ToolbarMain, New ToolStripItemClickedEventArgs(Main.tblPhieuKham))
+            Assert.Equal({"Bạn không có quyền tạo mới phiếu khám bệnh"}, d.Messages.ToArray())
+        End Using
     End Sub
 
     <Fact> Public Sub BuiltInUserIsNotDeleted()

@@ -169,7 +169,7 @@ Public Class frmDichVuLC1
     End Function
 
     Public Sub UpdateCongTV()
-        Dim sql As String, n As Long
+        Dim sql As String, n As String
         ' Sets the same MABSTH on every line of this record.
         sql = "UPDATE PhieuKhamCT SET MABSTH=" & vStrings.vSQL(cboMaNhomCV.SelectedValue, "") & " WHERE MAPK=" & vStrings.vSQL(MAPK, "")
         n = vADO.ExcuteSQL(sql, "")

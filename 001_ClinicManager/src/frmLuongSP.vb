@@ -100,9 +100,9 @@ Partial Public Class frmLuongSP
         Else
             sSQL = "UPDATE TiLeLuongSP SET TiLe=" & vStrings.vSQL(txtTiLeLuongSP.Value, "") & "WHERE MADV+'_'+ str(NgayTD) =" & vStrings.vSQL(itemid, "")
             sSQL = vSQL.SqlUpdate(sSQL, "GhiChu", txtGhiChu.Text, 0)
-            ' On edit, NgayTD is set to today's date, so the key built from MADV and NgayTD
-            ' changes once the update runs.
-            sSQL = vSQL.SqlUpdate(sSQL, "NgayTD", Today.ToString(), 0)
+            ' On edit, NgayTD takes the typed date, so the key built from MADV and NgayTD
+            ' changes when that date is changed.
+            sSQL = vSQL.SqlUpdate(sSQL, "NgayTD", txtNgayTD.Text, 0)
         End If
         sError = vADO.ExcuteSQL(sSQL, "")
         If sError <> "" Then

@@ -112,6 +112,8 @@ Public Class frmMain
         ' With no user id, only login, exit and reopen stay enabled and SetPermission is not run.
         If vPermission.uid = "" Then
             EnabledMenu(False)
+            ' With no object id, every detail right reads as denied.
+            cPhanQuyenCT = New vLibrary.clsPermission("", "U").GetPermission(0)
         Else
             EnabledMenu(True)
         End If
@@ -148,6 +150,8 @@ Public Class frmMain
         stUser.Text = "NSD:" & vLibrary.vPermission.uid
         If vLibrary.vPermission.uid = "" Then
             EnabledMenu(False)
+            ' With no object id, every detail right reads as denied.
+            cPhanQuyenCT = New vLibrary.clsPermission("", "U").GetPermission(0)
         Else
             EnabledMenu(True)
         End If

@@ -134,18 +134,21 @@ Public Class frmNhomCV
         cboTenNhomCV.Items.Clear()
         For stt = 0 To lstDichVu.Items.Count - 1
             ' A ticked row with no marker is inserted and an unticked row with a marker is
-            ' deleted. Rows whose tick matches their marker are left as they are.
+            ' deleted, and the marker then follows the row. Rows whose tick matches their marker
+            ' are left as they are.
             state = lstDichVu.Items(stt).SubItems(5).Text
             madv = lstDichVu.Items(stt).SubItems(0).Text
             If lstDichVu.Items(stt).Checked Then
                 If state = "" Then
                     MaNhomCV = txtMaNhomCV.Text
                     WriteItem(MaNhomCV, madv, Today.Date.ToString)
+                    lstDichVu.Items(stt).SubItems(5).Text = "O"
                 End If
             Else
                 If state <> "" Then
                     MaNhomCV = txtMaNhomCV.Text
                     ErrMsg = DeleteItem(MaNhomCV, madv)
+                    If ErrMsg = "" Then lstDichVu.Items(stt).SubItems(5).Text = ""
                 End If
             End If
         Next
@@ -180,6 +183,7 @@ Public Class frmNhomCV
             txtMaNhomCV.ReadOnly = True
         Else
             ClearCheck()
+            ReadNhomCV()
         End If
         ' Any combo change, including picking the empty entry, puts the form in edit mode.
         mStatus = "E"

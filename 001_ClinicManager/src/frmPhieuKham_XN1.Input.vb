@@ -136,6 +136,7 @@ Partial Public Class frmPhieuKham_XN1
         If Me.txtNgayKham.Text = "" And Ret = True Then
             MgBox("Ngày khám bệnh nhập chưa đúng, hãy nhập lại", Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)
             Me.txtNgayKham.Focus()
+            Return False
         End If
 
         If ShowMsg And Not Ret Then MgBox(StrError, Buttons.vbOKOnly, "Thông báo", IconValue.vbNone, False)

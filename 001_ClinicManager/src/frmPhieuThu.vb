@@ -117,12 +117,12 @@ Public Class frmPhieuThu
             txtNgayPS.Text = vConvert.CString(tbl.Rows(0).Item("NgayPS").ToString)
             txtNgayPS.Tag = txtNgayPS.Text
             txtNoiDung.Text = vConvert.CString(tbl.Rows(0).Item("NoiDung").ToString)
+            ' Changing the selection fires txtMaNV_SelectedIndexChanged, which copies the staff
+            ' name into txtTenKH, so the stored TenKH is loaded after it.
+            txtMaNV.SelectedValue = vConvert.CString(tbl.Rows(0).Item("MANV").ToString)
             txtTenKH.Text = vConvert.CString(tbl.Rows(0).Item("TenKH").ToString)
             txtDiaChi.Text = vConvert.CString(tbl.Rows(0).Item("DiaChi").ToString)
             txtNoiDung.Text = vConvert.CString(tbl.Rows(0).Item("NoiDung").ToString)
-            ' Changing the selection fires txtMaNV_SelectedIndexChanged, which overwrites the
-            ' TenKH loaded above with the staff name.
-            txtMaNV.SelectedValue = vConvert.CString(tbl.Rows(0).Item("MANV").ToString)
             txtSoTien.Text = vConvert.CDouble(tbl.Rows(0).Item("SoTien").ToString)
             txtSoTien1.Text = vConvert.CDouble(tbl.Rows(0).Item("SoTien1").ToString)
             txtMaKet.SelectedValue = vConvert.CString(tbl.Rows(0).Item("MAKET").ToString)
