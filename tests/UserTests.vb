@@ -63,16 +63,22 @@ Public Class UserTests
     End Sub
 
     <Fact> Public Sub WithoutAUserOnlyLoginReopenAndExitStayEnabled()
-        Using New Dialogs(OnDialog:=Sub(f) Click(f, "cmdExit_Click"))
-            CallOn(Main, "mnuThayDoiNSD_Click", Main, EventArgs.Empty)
-        End Using
-        Assert.Equal("NSD:", Main.stUser.Text)
-        Assert.Equal({"mnuDangNhap", "mnuOpenDatabase", "mnuKetThuc"}, EnabledItems())
-        ' The previous user's detail rights go with him: the toolbar's new slip is refused
-        Using d As New Dialogs(DialogResult.OK, Sub(f) f.Close())
-            CallOn(Main, "ToolbarMain_ItemClicked", Main.ToolbarMain, New ToolStripItemClickedEventArgs(Main.tblPhieuKham))
-            Assert.Equal({"Bạn không có quyền tạo mới phiếu khám bệnh"}, d.Messages.ToArray())
-        End Using
+        ' Logging in again, then at the start, each cancelled after a login as Administrator
+        For Each handler In {"mnuThayDoiNSD_Click", "frmMain_Load"}
+            Using New Dialogs(OnDialog:=Sub(f) Login(f, "Administrator", "admin"))
+                CallOn(Main, "mnuThayDoiNSD_Click", Main, EventArgs.Empty)
+            End Using
+            Using New Dialogs(OnDialog:=Sub(f) Click(f, "cmdExit_Click"))
+                CallOn(Main, handler, Main, EventArgs.Empty)
+            End Using
+            Assert.Equal("NSD:", Main.stUser.Text)
+            Assert.Equal({"mnuDangNhap", "mnuOpenDatabase", "mnuKetThuc"}, EnabledItems())
+            ' The previous user's detail rights go with him: the toolbar's new slip is refused
+            Using d As New Dialogs(DialogResult.OK, Sub(f) f.Close())
+                CallOn(Main, "ToolbarMain_ItemClicked", Main.ToolbarMain, New ToolStripItemClickedEventArgs(Main.tblPhieuKham))
+                Assert.Equal({"Bạn không có quyền tạo mới phiếu khám bệnh"}, d.Messages.ToArray())
+            End Using
+        Next
     End Sub
 
     <Fact> Public Sub BuiltInUserIsNotDeleted()
